@@ -1,0 +1,63 @@
+Partial Class Procedura_guidata
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RichTextBox63 As System.Windows.Forms.RichTextBox
+    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents RichTextBox64 As System.Windows.Forms.RichTextBox
+    Friend WithEvents NumericUpDown11 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ComboBox25 As System.Windows.Forms.ComboBox
+    Friend WithEvents RichTextBox65 As System.Windows.Forms.RichTextBox
+    Friend WithEvents RichTextBox66 As System.Windows.Forms.RichTextBox
+    Friend WithEvents TextBox13 As System.Windows.Forms.TextBox
+    Friend WithEvents RichTextBox67 As System.Windows.Forms.RichTextBox
+    Friend WithEvents NumericUpDown12 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents RichTextBox68 As System.Windows.Forms.RichTextBox
+    Friend WithEvents ComboBox26 As System.Windows.Forms.ComboBox
+    Friend WithEvents RichTextBox69 As System.Windows.Forms.RichTextBox
+    Friend WithEvents NumericUpDown13 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents RichTextBox70 As System.Windows.Forms.RichTextBox
+    Friend WithEvents NumericUpDown14 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents RichTextBox71 As System.Windows.Forms.RichTextBox
+    Friend WithEvents ComboBox27 As System.Windows.Forms.ComboBox
+    Friend WithEvents RichTextBox72 As System.Windows.Forms.RichTextBox
+    Friend WithEvents ComboBox28 As System.Windows.Forms.ComboBox
+    Friend WithEvents RichTextBox73 As System.Windows.Forms.RichTextBox
+    Friend WithEvents RichTextBox74 As System.Windows.Forms.RichTextBox
+    Friend WithEvents RichTextBox25 As System.Windows.Forms.RichTextBox
+    Friend WithEvents cmbModbusCom As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbModbusParity As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbModbusBaud As System.Windows.Forms.ComboBox
+    Friend WithEvents numModbusAddr As System.Windows.Forms.NumericUpDown
+    Friend WithEvents pBarRicercaAut As System.Windows.Forms.ProgressBar
+    Friend WithEvents btnSendS311A As System.Windows.Forms.Button
+    Friend WithEvents btnChangeCfg As System.Windows.Forms.Button
+    Friend WithEvents btnLoadS311A As System.Windows.Forms.Button
+    Friend WithEvents btnLoadFile As System.Windows.Forms.Button
+    Friend WithEvents btnTestCfg As System.Windows.Forms.Button
+    Friend WithEvents btnModCfg As System.Windows.Forms.Button
+    Friend WithEvents btnNuovaCfg As System.Windows.Forms.Button
+    Friend WithEvents btnSaveCfgFile As System.Windows.Forms.Button
+    Friend WithEvents Btn_InviaCfg As System.Windows.Forms.Button
+    Friend WithEvents cmbModBusSlaveParity As System.Windows.Forms.ComboBox
+    Friend WithEvents numModBusSlaveDelay As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmbModBusSlaveBaud As System.Windows.Forms.ComboBox
+    Friend WithEvents numModBusSlaveAddr As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmbModBusSlaveOnOff As System.Windows.Forms.ComboBox
+    Friend WithEvents txtUscitaMax As System.Windows.Forms.TextBox
+    Friend WithEvents numUscitaMax As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numHI_T As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtUscitaMin As System.Windows.Forms.TextBox
+    Friend WithEvents numUscitaMin As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numLO_T As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmbUscitaTipo As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbUscitaOn As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbAllarme2rele As System.Windows.Forms.ComboBox
+    Friend WithEvents numAllarme2isteresi As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numAllarme2Soglia As System.Windows.Forms.NumericUpDown
+    Friend WithEvents cmbAllarme2action As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbAllarme2on As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbAllarme1Rele As System.Windows.Forms.ComboBox
+    Friend WithEvents numAllarme1isteresi As System.Windows.Forms.NumericUpDown
+    Friend WithEvents numAllarme1Soglia As System.Windows.Forms.NumericUpDown
+
+End Class
