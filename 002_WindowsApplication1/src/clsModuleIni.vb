@@ -77,7 +77,7 @@ Public Class clsModuleIni
     End Property
 
     Public Function HasBaudRate(baudRate As Integer) As Boolean
-        For Each rate In _listBaudRates
+        For Each rate As BaudRate In _listBaudRates
             If rate.Rate = baudRate Then Return True
         Next
         Return False
@@ -88,7 +88,7 @@ Public Class clsModuleIni
     ''' Check HasBaudRate first when that matters.
     ''' </summary>
     Public Function GetBaudRateSwitchCode(baudRate As Integer) As Integer
-        For Each rate In _listBaudRates
+        For Each rate As BaudRate In _listBaudRates
             If rate.Rate = baudRate Then
                 Return rate.SwitchCode
             End If

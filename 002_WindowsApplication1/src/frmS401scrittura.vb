@@ -88,11 +88,11 @@ Public Class frmS401scrittura
         Else
             ' Coil is kept only for a boolean logic source; any other source falls back to
             ' HoldingRegister.
-            If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.Coil Then _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.HoldingRegister
+            If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.CoilRegister Then _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.HoldingRegister
         End If
 
         If _scrittura.IsBoolean Then
-            If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.Coil Then
+            If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.CoilRegister Then
                 numBit.Visible = False
                 lblBit.Visible = False
             Else
@@ -137,7 +137,7 @@ Public Class frmS401scrittura
             _scrittura.triggerEnable = False
         End If
 
-        If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.Coil Then
+        If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.CoilRegister Then
             If cmbTriggerMode.Items.Count = 4 Then
                 ' Removing index 2 twice drops the last two modes and keeps modes 0 and 1 for a
                 ' coil.
@@ -199,7 +199,7 @@ Public Class frmS401scrittura
             _scrittura.regBit = numBit.Value
 
             ' A coil stays only when the source is boolean or the trigger forces a boolean write.
-            If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.Coil Then If Not ([boolean] Or _scrittura.TriggerForceBoolean) Then _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.HoldingRegister
+            If _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.CoilRegister Then If Not ([boolean] Or _scrittura.TriggerForceBoolean) Then _scrittura.tipoRegistro = clsScrittura.EnumFunzioniModbus.HoldingRegister
         Else
             Dim regs() As String = _scrittura.GetRegistriByType(_scrittura.IsBooleanFL)
 

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Text
 Imports System.Reflection
 
-Module globals
+Public Module globals
 
     Public Enum EnumS401models
         v1

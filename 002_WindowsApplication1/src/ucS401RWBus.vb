@@ -66,7 +66,7 @@ Public Class ucS401RWBus
     Private Sub RWBusItemMouseClickEventHandler(ByVal sender As Object, ByVal e As ucS401RWBusItemEventArgs)
         ' Events are raised only when the settings form returns True; _busMode picks which one.
         If frmSetLettureScritture.Initialize(e.Modulo, _busMode) Then
-            If (_busMode = frmSetLettureScritture.EnumSettingType.Read) Then
+            If (_busMode = frmSetLettureScritture.EnumSettingType.Reading) Then
                 RaiseEvent ChangedReadItems(Me, New EventArgs)
             Else
                 RaiseEvent ChangedWriteItems(Me, New EventArgs)

@@ -38,7 +38,7 @@ Public Class ucS401RWBusItem
 
     Private Sub ucS401RWBusItem_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
         'se è stata raggiunta la capienza  massima esce
-        If _busMode = frmSetLettureScritture.EnumSettingType.Read Then
+        If _busMode = frmSetLettureScritture.EnumSettingType.Reading Then
             ' A click at the limit shows an error and raises no event.
             If clsS401cfg.ListLetture.Count = 20 Then
                 Procedura_guidata.visualizzaMsgErrore(My.Resources.raggiunteMaxLetture, Nothing)
