@@ -83,6 +83,27 @@ Public Module Ui
                  End Sub)
     End Sub
 
+    ''' <summary>Folder that the last dialog answered by AnswerFileDialog opened in.</summary>
+    Public LastDialogFolder As String
+
+    ''' <summary>
+    ''' The next file or folder dialog (under Mono a form that holds its CommonDialog) is answered
+    ''' OK with path, or Cancel when path is Nothing.
+    ''' </summary>
+    Public Sub AnswerFileDialog(path As String)
+        OnDialog(Sub(f)
+                     Dim d = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                     If TypeOf d Is FileDialog Then
+                         LastDialogFolder = DirectCast(d, FileDialog).InitialDirectory
+                         If path IsNot Nothing Then DirectCast(d, FileDialog).FileName = path
+                     Else
+                         LastDialogFolder = DirectCast(d, FolderBrowserDialog).SelectedPath
+                         If path IsNot Nothing Then DirectCast(d, FolderBrowserDialog).SelectedPath = path
+                     End If
+                     f.DialogResult = If(path Is Nothing, DialogResult.Cancel, DialogResult.OK)
+                 End Sub)
+    End Sub
+
     ''' <summary>Forgets the queued answers and the recorded messages.</summary>
     Public Sub Reset()
         SyncLock dialogHandlers
@@ -102,7 +123,7 @@ Public Module Ui
     Private busy As Boolean
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)
         If busy Then Return
-        For Each f As Form In Application.OpenForms
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
             If f.Modal AndAlso f.Visible AndAlso Not Object.Equals(f.Tag, "answered") Then
                 busy = True
                 f.Tag = "answered"

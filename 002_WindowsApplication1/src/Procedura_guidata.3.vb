@@ -236,7 +236,7 @@ Partial Public Class Procedura_guidata
         setStato12()
     End Sub
 
-    Private Sub btnSaveCfgFile_Click(sender As Object, e As EventArgs) Handles btnSaveCfgFile.Click
+    Private Sub btnSaveCfgFile_Click(sender As Object, e As EventArgs) Handles btnSaveCfgFile.Click, btnSaveCfgFile2.Click
         Try
             Dim saf As New SaveFileDialog
             saf.Title = My.Resources.SelSaveFile
@@ -433,7 +433,7 @@ Partial Public Class Procedura_guidata
 
             'write empty records
             For cc As Integer = 0 To 19
-                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + CInt(clsLettura.RecordLenght * 0), clsLettura.RecordLenght, clsLettura.GetModbusEmptyRecord)
+                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + CInt(clsLettura.RecordLenght * cc), clsLettura.RecordLenght, clsLettura.GetModbusEmptyRecord)
                 ' The progress bar moves in bands: empty records 10 to 25, readings 25 to 40
                 ' (scaled for 20), functions 40 to 60 and writes 60 to 80 (scaled for 10).
                 pBar1.Value = 10 + cc / 20 * 15

@@ -66,14 +66,14 @@ Partial Public Class Procedura_guidata
             cmbModBusSlaveParity.SelectedIndex = regconfig(1) And 255
             cmbModBusSlaveBaud.SelectedIndex = regconfig(2) \ 256
             numModBusSlaveDelay.Value = regconfig(2) And 255
-            numModBusMasterTimeOut.Value = regconfig(3) \ 256
+            numModBusMasterTimeOut.Value = (regconfig(3) \ 256) * 10
             cmbModBusMasterParity.SelectedIndex = regconfig(3) And 255
             cmbModBusMasterBaud.SelectedIndex = regconfig(4) \ 256
             ' The low byte holds the delay in tens, so a stored 5 shows as 50.
             numModBusMasterDelay.Value = (regconfig(4) And 255) * 10
             Filter_level.Value = regconfig(5) And 15
             cmbVisLingua.SelectedIndex = (regconfig(5) \ 256) And 31
-            cmbVisNumMisure.SelectedIndex = (regconfig(5) \ 256) And 224
+            cmbVisNumMisure.SelectedIndex = ((regconfig(5) \ 256) And 224) \ &H20
             cmbVisAutoscrollOnOff.SelectedIndex = (regconfig(6) \ 256)
             numVisAutoscroll.Value = regconfig(6) And 255
 
@@ -306,13 +306,7 @@ Partial Public Class Procedura_guidata
                 par = System.IO.Ports.Parity.Odd
             End If
 
-            mCom.Serial_Open(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), baud, par, 8, System.IO.Ports.StopBits.One, 300, System.IO.Ports.Handshake.None)
-            mRtu.Modbus_setSerial(mCom)
-            mRtu.nRetry = 3
-            mRtu.Address = numModbusAddr.Value
-            mRtu.Timeout = 300
-
-            If Not checkConnected(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), baud, par, numModbusAddr.Value) Then
+            If Not checkConnected(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), baud, cmbModbusParity.SelectedIndex, numModbusAddr.Value) Then
                 Timer4.Stop()
                 visualizzaMsg(My.Resources.CambioParModbus)
                 txtStato.Text = My.Resources.StNonConnesso
@@ -324,7 +318,12 @@ Partial Public Class Procedura_guidata
 
             pBarReading.Value = 0
 
-            If mCom.Serial_isOpen() Then mCom.Serial_Close()
+            ' checkConnected closes the port, so it is opened again for the reads below.
+            mCom.Serial_Open(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), baud, par, 8, System.IO.Ports.StopBits.One, 300, System.IO.Ports.Handshake.None)
+            mRtu.Modbus_setSerial(mCom)
+            mRtu.nRetry = 3
+            mRtu.Address = numModbusAddr.Value
+            mRtu.Timeout = 300
             ' acquisizione statusBits
             Dim reply(-1) As Integer
             reply = mRtu.Read_Holding_Registers(2, 1)
@@ -647,7 +646,7 @@ Partial Public Class Procedura_guidata
         showHelp()
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem4.Click
         wkdir = INI_LEGGI(pathFileIni, "GENERAL", "WORKING DIR", "")
         Dim scegliCartella As New FolderBrowserDialog
         scegliCartella.Description = My.Resources.WorkDir

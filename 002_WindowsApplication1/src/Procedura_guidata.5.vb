@@ -25,7 +25,7 @@ Partial Public Class Procedura_guidata
         btnAvanti.Enabled = False
     End Sub
 
-    Private Sub btnSendMultipleS311A_Click(sender As Object, e As EventArgs)
+    Private Sub btnSendMultipleS311A_Click(sender As Object, e As EventArgs) Handles btnSendMultipleS311A.Click
         stato = EnumStato.ClonaConfigurazione
         nuovaTab()
         btnIndietro.Enabled = True

@@ -122,6 +122,8 @@ Partial Class Procedura_guidata
         Me.Label17 = New System.Windows.Forms.Label()
         Me.btnChangeCfg = New System.Windows.Forms.Button()
         Me.btnSendS311A = New System.Windows.Forms.Button()
+        Me.btnSaveCfgFile2 = New System.Windows.Forms.Button()
+        Me.btnSendMultipleS311A = New System.Windows.Forms.Button()
         Me.pBar3 = New System.Windows.Forms.ProgressBar()
         Me.TabPage17 = New WindowsApplication1.DratefenTabPage()
         Me.Label18 = New System.Windows.Forms.Label()
@@ -462,6 +464,7 @@ Partial Class Procedura_guidata
         Me.cmbModBusMasterBaud.Name = "cmbModBusMasterBaud"
         Me.cmbModBusMasterBaud.Size = New System.Drawing.Size(180, 24)
         Me.cmbModBusMasterBaud.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbModBusMasterBaud.Items.AddRange(New Object() {"1200", "2400", "4800", "9600", "14400", "19200", "28800", "38400", "57600", "115200"})
         Me.Label29.Location = New System.Drawing.Point(60, 123)
         Me.Label29.Size = New System.Drawing.Size(190, 20)
         Me.Label29.Text = "Master parity"
@@ -784,8 +787,18 @@ Partial Class Procedura_guidata
         Me.btnSendS311A.Name = "btnSendS311A"
         Me.btnSendS311A.Size = New System.Drawing.Size(200, 40)
         Me.btnSendS311A.Text = "Send to the S401"
+        'btnSaveCfgFile2
+        Me.btnSaveCfgFile2.Location = New System.Drawing.Point(40, 190)
+        Me.btnSaveCfgFile2.Name = "btnSaveCfgFile2"
+        Me.btnSaveCfgFile2.Size = New System.Drawing.Size(200, 40)
+        Me.btnSaveCfgFile2.Text = "Save to file"
+        'btnSendMultipleS311A
+        Me.btnSendMultipleS311A.Location = New System.Drawing.Point(40, 250)
+        Me.btnSendMultipleS311A.Name = "btnSendMultipleS311A"
+        Me.btnSendMultipleS311A.Size = New System.Drawing.Size(200, 40)
+        Me.btnSendMultipleS311A.Text = "Send to several S401"
         'pBar3
-        Me.pBar3.Location = New System.Drawing.Point(40, 190)
+        Me.pBar3.Location = New System.Drawing.Point(40, 310)
         Me.pBar3.Name = "pBar3"
         Me.pBar3.Size = New System.Drawing.Size(600, 23)
         Me.pBar3.Visible = False
@@ -1332,6 +1345,8 @@ Partial Class Procedura_guidata
         Me.TabPage16.Controls.Add(Me.Label17)
         Me.TabPage16.Controls.Add(Me.btnChangeCfg)
         Me.TabPage16.Controls.Add(Me.btnSendS311A)
+        Me.TabPage16.Controls.Add(Me.btnSaveCfgFile2)
+        Me.TabPage16.Controls.Add(Me.btnSendMultipleS311A)
         Me.TabPage16.Controls.Add(Me.pBar3)
         Me.TabPage17.Controls.Add(Me.Label18)
         Me.TabPage17.Controls.Add(Me.pboxMisuraIstantanea)
@@ -1448,5 +1463,8 @@ Partial Class Procedura_guidata
         Me.PerformLayout()
 
     End Sub
+
+    Friend WithEvents btnSaveCfgFile2 As System.Windows.Forms.Button
+    Friend WithEvents btnSendMultipleS311A As System.Windows.Forms.Button
 
 End Class
