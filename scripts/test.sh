@@ -2,6 +2,7 @@
 # Builds both programs, the stand-ins and the tests, then runs every test under Xvfb.
 set -uo pipefail
 cd "$(dirname "$0")/.."
+dotnet build stubs/ModbusSlave/ModbusSlave.vbproj -nologo -v q || exit 1
 dotnet build tests/Tests.vbproj -nologo -v q || exit 1
 if [ -f stubs/ptyshim/ptyshim.c ]; then
   gcc -shared -fPIC -O2 -o stubs/ptyshim/ptyshim.so stubs/ptyshim/ptyshim.c -ldl || exit 1

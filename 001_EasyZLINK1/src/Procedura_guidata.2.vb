@@ -2,7 +2,7 @@ Imports System.IO
 Partial Public Class Procedura_guidata
     Inherits System.Windows.Forms.Form
 
-    Private Sub Timer7_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Timer7_Tick(sender As System.Object, e As System.EventArgs) Handles Timer7.Tick
         ' The timer is stopped while the blocking serial probes run. It is started again only when
         ' the search moves on to the next port.
         Timer7.Stop()
@@ -206,7 +206,7 @@ Partial Public Class Procedura_guidata
         End Try
     End Sub
 
-    Private Sub cmbFunzionamento_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cmbFunzionamento_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbFunzionamento.SelectedIndexChanged
         ' The flag lets code fill the combo box without running the mode switch.
         If cmbFunzEnabled Then
             ' Clearing Items resets SelectedIndex, so the master/slave choice is saved first and
@@ -239,7 +239,7 @@ Partial Public Class Procedura_guidata
         PictureBoxSpiegazione.Image = My.Resources.remote1
     End Sub
 
-    Private Sub btnStartConfigurazione_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnStartConfigurazione_Click(sender As System.Object, e As System.EventArgs) Handles btnStartConfigurazione.Click
         stato = StatiWizard.CONFIGURAZIONE
         btnAvanti.Enabled = True
         btnIndietro.Enabled = True
@@ -248,7 +248,7 @@ Partial Public Class Procedura_guidata
         ComboBoxModel.SelectedIndex = 1
     End Sub
 
-    Private Sub btnStartTest_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnStartTest_Click(sender As System.Object, e As System.EventArgs) Handles btnStartTest.Click
         stato = StatiWizard.VERIFICA
         btnAvanti.Enabled = True
         btnIndietro.Enabled = True
@@ -411,7 +411,7 @@ Partial Public Class Procedura_guidata
         End If
     End Sub
 
-    Private Sub Timer8_Tick(sender As System.Object, e As System.EventArgs)
+    Private Sub Timer8_Tick(sender As System.Object, e As System.EventArgs) Handles Timer8.Tick
         ' The timer is stopped during the poll so that a slow read cannot stack ticks. With 3
         ' retries and a 1000 ms timeout, a single read can block for several seconds. The timer is
         ' restarted after the poll.
@@ -606,15 +606,15 @@ Partial Public Class Procedura_guidata
         Return False
     End Function
 
-    Private Sub btnTestAzzeraCntFailRead_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnTestAzzeraCntFailRead_Click(sender As System.Object, e As System.EventArgs) Handles btnTestAzzeraCntFailRead.Click
         sendModbusClearCntFailRead()
     End Sub
 
-    Private Sub btnTestAzzeraCntFailWrite_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnTestAzzeraCntFailWrite_Click(sender As System.Object, e As System.EventArgs) Handles btnTestAzzeraCntFailWrite.Click
         sendModbusClearCntFailWrite()
     End Sub
 
-    Private Sub btnAnaModifica_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnAnaModifica_Click(sender As System.Object, e As System.EventArgs) Handles btnAnaModifica.Click
         Dim index As Integer = UcZLINKlistAnalogiche.getSelected()
         If index <> -1 Then
             ' The first argument is 1 for analog and 0 for digital. The second argument is False
@@ -641,7 +641,7 @@ Partial Public Class Procedura_guidata
         End If
     End Sub
 
-    Private Sub btnDigModifica_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnDigModifica_Click(sender As System.Object, e As System.EventArgs) Handles btnDigModifica.Click
         Dim index As Integer = UcZLINKlistDigitali.getSelected()
         If index <> -1 Then
             Dim provDefinizioni As New frmINOUT(0, False, moduliDigitaliSrg, My.Resources.Resources.digitaliInput, Me.Location, Me.Size)
@@ -728,7 +728,7 @@ Partial Public Class Procedura_guidata
         For i = 0 To pos - 1
             n(i) = digitali(i)
         Next
-        For i = pos + 1 To 18
+        For i = pos + 1 To 19
             n(i - 1) = digitali(i)
         Next
         digitali = n
@@ -743,7 +743,7 @@ Partial Public Class Procedura_guidata
         For i = 0 To pos - 1
             n(i) = analogiche(i)
         Next
-        For i = pos + 1 To 48
+        For i = pos + 1 To 49
             n(i - 1) = analogiche(i)
         Next
         analogiche = n
@@ -751,7 +751,7 @@ Partial Public Class Procedura_guidata
         UcZLINKlistAnalogiche.removeSelected()
     End Sub
 
-    Private Sub ButtonLoadPuntoPunto_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonLoadPuntoPunto_Click(sender As System.Object, e As System.EventArgs) Handles ButtonLoadPuntoPunto.Click
         NumericUpDownQuarantena.Value = 0
         NumericUpDownTimeoutDiscovery.Value = 1000
         NumericUpDownRetryRadio.Value = 1
@@ -762,7 +762,7 @@ Partial Public Class Procedura_guidata
         TrackBarTimeoutRadio.Value = 16
     End Sub
 
-    Private Sub ButtonLoadMeshSimple_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonLoadMeshSimple_Click(sender As System.Object, e As System.EventArgs) Handles ButtonLoadMeshSimple.Click
         NumericUpDownQuarantena.Value = 0
         NumericUpDownTimeoutDiscovery.Value = 1000
         ' This preset differs from the point-to-point preset only in the radio retry count, 3
@@ -774,12 +774,12 @@ Partial Public Class Procedura_guidata
         TrackBarTimeoutRadio.Value = 16
     End Sub
 
-    Private Sub TrackBarTimeoutBus_Scroll_1(sender As System.Object, e As System.EventArgs)
+    Private Sub TrackBarTimeoutBus_Scroll_1(sender As System.Object, e As System.EventArgs) Handles TrackBarTimeoutBus.ValueChanged
         ' Each trackbar step is 31.25 ms, so step 4 is 125 ms. The presets pair radio step 16 with
         ' 500 ms, which is the same 31.25 ms per step.
         TextBoxmsTimeoutBus.Text = TrackBarTimeoutBus.Value * 31.25
     End Sub
-    Private Sub btnRicercaMan_Click_1(sender As Object, e As EventArgs)
+    Private Sub btnRicercaMan_Click_1(sender As Object, e As EventArgs) Handles btnRicercaMan.Click
         stato = StatiWizard.RICERCAMANUALE
         nuovaTab()
         btnIndietro.Enabled = True
@@ -805,9 +805,10 @@ Partial Public Class Procedura_guidata
 
             'Checka se esiste almeno una centrale connessa
             For i = 0 To ss.Length - 1
-                If (checkConnected(ss(i))) Then
-                    txtStato.Text = My.Resources.Resources.StNonConnesso
-                    Return False
+                If (checkConnected_C51(ss(i))) Then
+                    cmbModbusCom.SelectedIndex = i
+                    showStatoConnesso()
+                    Return True
                 End If
             Next
         End If
@@ -830,7 +831,7 @@ Partial Public Class Procedura_guidata
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' This resets the firmware page the same way as the device-found branch of Timer7_Tick,
         ' but updateBLon keeps its current value.
         stato = StatiWizard.UPDATEFW

@@ -173,7 +173,7 @@ Partial Public Class Procedura_guidata
 
 #End Region
 
-    Private Sub btnUpdateFirmware_Click(sender As Object, e As EventArgs)
+    Private Sub btnUpdateFirmware_Click(sender As Object, e As EventArgs) Handles btnUpdateFirmware.Click
         stato = 2
         nuovaTab()
         setOffline(False)
@@ -298,7 +298,7 @@ Partial Public Class Procedura_guidata
 
     End Function
 
-    Private Sub btnSelectFWUpdate_Click(sender As Object, e As EventArgs)
+    Private Sub btnSelectFWUpdate_Click(sender As Object, e As EventArgs) Handles btnSelectFWUpdate.Click
         openFileDialog1.InitialDirectory = Path.GetDirectoryName(Application.ExecutablePath)
         ' The filter only matches a file named exactly zlink1.hex.
         openFileDialog1.Filter = "Hex files (zlink1.hex)|zlink1.hex"
@@ -336,7 +336,7 @@ Partial Public Class Procedura_guidata
 
     End Sub
 
-    Private Sub btnSendUpdateFw_Click(sender As Object, e As EventArgs)
+    Private Sub btnSendUpdateFw_Click(sender As Object, e As EventArgs) Handles btnSendUpdateFw.Click
         If visualizzaConfermaMsg(My.Resources.UpdateWarn) = True Then
             ButtonHome.Enabled = False
             btnAvanti.Enabled = False
@@ -386,7 +386,7 @@ Partial Public Class Procedura_guidata
         End If
     End Sub
 
-    Private Sub Timer5_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer5_Tick(sender As Object, e As EventArgs) Handles Timer5.Tick
         ' This timer can tick before any processor exists.
         If (serialCommProc IsNot Nothing) Then
             serialCommProc.ResponseTimeoutCheck()
@@ -397,7 +397,7 @@ Partial Public Class Procedura_guidata
     ''' This runs on the worker thread, so it touches no controls. FinishPriorPendingRequest is
     ''' called whether the read succeeds or fails.
     ''' </summary>
-    Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         Dim result As HexImage.FileOpenResult = hexImage.OpenHexFile(openFileDialog1)
 
@@ -418,7 +418,7 @@ Partial Public Class Procedura_guidata
     ''' <summary>
     ''' BackgroundWorker raises this on the thread that started it, so controls are updated here.
     ''' </summary>
-    Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If (fileOk) Then
             visualizzaMsg(My.Resources.HexSuccess)
             btnSendUpdateFw.Enabled = True
@@ -430,7 +430,7 @@ Partial Public Class Procedura_guidata
         End If
     End Sub
 
-    Private Sub Timer6_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer6_Tick(sender As Object, e As EventArgs) Handles Timer6.Tick
         If serialCommProc.getDeletedAllPages Then
             doneDelete(True)
         Else
@@ -465,7 +465,7 @@ Partial Public Class Procedura_guidata
         End If
     End Sub
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         If (serialCommProc.UpdateAppFW) Then
             doneUpdate(True)
 
@@ -525,7 +525,7 @@ Partial Public Class Procedura_guidata
         btnSendUpdateFw.Enabled = True
     End Sub
 
-    Private Sub stopUpdate_Click(sender As Object, e As EventArgs)
+    Private Sub stopUpdate_Click(sender As Object, e As EventArgs) Handles stopUpdate.Click
         doneUpdate(False)
 
     End Sub

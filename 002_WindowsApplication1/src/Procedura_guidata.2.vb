@@ -742,6 +742,8 @@ Partial Public Class Procedura_guidata
     Private Sub nuovaTab()
 
         'visualizza la nuova pagina
+        ' Focus leaves the page first: Mono fails removing the page that holds the focused button.
+        TabControl1.Focus()
         TabControl1.TabPages.RemoveAt(0)
         ' The current page is removed before the new one is added, so index 0 is always the page
         ' for stato. The page title is cleared so no tab header text shows.

@@ -1,0 +1,102 @@
+' Stand-in for the S401 device: a Modbus RTU slave (functions 03, 06, 16) on one end of a socat pty
+' pair, answering from its own table of holding registers. Run under mono with stubs/ptyshim preloaded.
+'
+'   mono ModbusSlave.exe PORT [--address 1] [--baud 38400] [--parity none|even|odd] [--stopbits 1|2]
+'        [--peer /dev/ttyUSBnn] [--mode s401] [--fw 3] [--size 1024] [--reg N=V]... [--data FILE]
+'        [--dump FILE] [--verbose]
+'
+' PORT: this end of the pair. --peer: the other end (the program's); when given, a frame sent from
+' there at another baud or parity is noise and gets no answer. --reg and --data set registers
+' ("N=V" lines, # comments); the data file is read again when it changes (changed lines are applied).
+' --dump: the register table ("N=V" lines, zero registers left out) is written there at start, after
+' each write frame and after each data file change.
+Imports System.IO.Ports
+
+Module Program
+
+    ''' <summary>The protocol spoken on the line now (a mode may switch it, e.g. to a bootloader).</summary>
+    Public Protocol As ILinkProtocol
+    Public Verbose As Boolean
+
+    Function Main(args As String()) As Integer
+        Dim opt As New Dictionary(Of String, String) From {
+            {"--address", "1"}, {"--baud", "38400"}, {"--parity", "none"}, {"--stopbits", "1"},
+            {"--mode", "s401"}, {"--fw", "3"}, {"--size", "1024"}}
+        Dim regs As New List(Of String)
+        Dim portName As String = Nothing
+        Dim i As Integer = 0
+        While i < args.Length
+            If args(i) = "--verbose" Then
+                Verbose = True
+            ElseIf args(i) = "--reg" AndAlso i + 1 < args.Length Then
+                i += 1 : regs.Add(args(i))
+            ElseIf opt.ContainsKey(args(i)) OrElse {"--peer", "--data", "--dump"}.Contains(args(i)) Then
+                If i + 1 >= args.Length Then Return Usage("missing value for " & args(i))
+                opt(args(i)) = args(i + 1) : i += 1
+            ElseIf portName Is Nothing AndAlso Not args(i).StartsWith("--") Then
+                portName = args(i)
+            Else
+                Return Usage("unknown argument " & args(i))
+            End If
+            i += 1
+        End While
+        If portName Is Nothing Then Return Usage("missing PORT")
+
+        Dim table As New RegisterTable(CInt(opt("--size")))
+        Dim slave As New RtuSlave(CInt(opt("--address")), table)
+        Select Case opt("--mode")
+            Case "s401"
+                ' identity checked by the program: high byte 0x25, low byte the firmware revision;
+                ' the reading record slots 100-359 start empty
+                table.Values(0) = &H2500 Or (CInt(opt("--fw")) And 255)
+                For r As Integer = 100 To 359
+                    table.Values(r) = &HFFFF
+                Next
+            Case Else
+                Return Usage("unknown mode " & opt("--mode"))
+        End Select
+        Protocol = slave
+        For Each r In regs
+            If Not table.Apply(r) Then Return Usage("bad --reg " & r)
+        Next
+        table.DataPath = If(opt.ContainsKey("--data"), opt("--data"), Nothing)
+        table.DumpPath = If(opt.ContainsKey("--dump"), opt("--dump"), Nothing)
+
+        Dim parity As Parity = CType([Enum].Parse(GetType(Parity), opt("--parity"), True), Parity)
+        Dim stopBits As StopBits = If(opt("--stopbits") = "2", StopBits.Two, StopBits.One)
+        Dim line As New SerialLine(portName, CInt(opt("--baud")), parity, stopBits, If(opt.ContainsKey("--peer"), opt("--peer"), Nothing))
+        table.ReloadIfChanged(True)
+        Console.WriteLine("{0} stand-in on {1}: address {2}, {3} baud, parity {4}, stop bits {5}", opt("--mode"), portName, opt("--address"), opt("--baud"), parity, opt("--stopbits"))
+
+        Dim buf(511) As Byte
+        Do
+            Dim n As Integer = line.Read(buf)
+            If n = 0 Then
+                Protocol.Silence()
+                table.ReloadIfChanged(False)
+                If Not IO.File.Exists(portName) Then Return 0 ' the pty pair is gone
+            ElseIf Not line.PeerMatches() Then
+                Protocol.Silence()
+                Log("noise ({0} bytes sent at other line settings)", n)
+            Else
+                Dim answer As Byte() = Protocol.Receive(buf, n)
+                If answer.Length > 0 Then line.Write(answer)
+            End If
+        Loop
+    End Function
+
+    Private Function Usage(msg As String) As Integer
+        Console.Error.WriteLine("ModbusSlave: " & msg)
+        Console.Error.WriteLine("usage: ModbusSlave.exe PORT [--address N] [--baud N] [--parity none|even|odd] [--stopbits 1|2] [--peer PATH] [--mode s401] [--fw N] [--size N] [--reg N=V]... [--data FILE] [--dump FILE] [--verbose]")
+        Return 2
+    End Function
+
+    Public Sub Log(format As String, ParamArray args As Object())
+        If Verbose Then Console.WriteLine(Date.Now.ToString("HH:mm:ss.fff ") & String.Format(format, args))
+    End Sub
+
+    Public Function Hex(data As IEnumerable(Of Byte)) As String
+        Return String.Join(" ", data.Select(Function(b) b.ToString("X2")))
+    End Function
+
+End Module
