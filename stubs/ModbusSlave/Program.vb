@@ -3,14 +3,14 @@
 '
 '   mono ModbusSlave.exe PORT [--address 1] [--baud 38400] [--parity none|even|odd] [--stopbits 1|2]
 '        [--peer /dev/ttyUSBnn] [--mode s401] [--fw 3] [--size 1024] [--reg N=V]... [--data FILE]
-'        [--dump FILE] [--verbose]
+'        [--dump FILE] [--verbose] [--bad-crc]
 '
 ' PORT: this end of the pair. --peer: the other end (the program's); when given, a frame sent from
 ' there at another baud or parity is noise and gets no answer. --reg and --data set registers
-' ("N=V" lines, # comments); the data file is read again when it changes (changed lines are applied).
+' ("N=V" lines, # comments); the data file is read again whenever it changes and all its lines applied.
 ' --dump: the register table ("N=V" lines, zero registers left out) is written there at start, after
-' each write frame and after each data file change.
-Imports System.IO.Ports
+' each write frame and after each data file change. --bad-crc: every answer goes out with a wrong
+' CRC (a line fault, for the master's CRC check).
 
 Module Program
 
@@ -23,11 +23,14 @@ Module Program
             {"--address", "1"}, {"--baud", "38400"}, {"--parity", "none"}, {"--stopbits", "1"},
             {"--mode", "s401"}, {"--fw", "3"}, {"--size", "1024"}}
         Dim regs As New List(Of String)
+        Dim badCrc As Boolean
         Dim portName As String = Nothing
         Dim i As Integer = 0
         While i < args.Length
             If args(i) = "--verbose" Then
                 Verbose = True
+            ElseIf args(i) = "--bad-crc" Then
+                badCrc = True
             ElseIf args(i) = "--reg" AndAlso i + 1 < args.Length Then
                 i += 1 : regs.Add(args(i))
             ElseIf opt.ContainsKey(args(i)) OrElse {"--peer", "--data", "--dump"}.Contains(args(i)) Then
@@ -43,7 +46,7 @@ Module Program
         If portName Is Nothing Then Return Usage("missing PORT")
 
         Dim table As New RegisterTable(CInt(opt("--size")))
-        Dim slave As New RtuSlave(CInt(opt("--address")), table)
+        Dim slave As New RtuSlave(CInt(opt("--address")), table) With {.BadCrc = badCrc}
         Select Case opt("--mode")
             Case "s401"
                 ' identity checked by the program: high byte 0x25, low byte the firmware revision;
@@ -62,6 +65,7 @@ Module Program
         table.DataPath = If(opt.ContainsKey("--data"), opt("--data"), Nothing)
         table.DumpPath = If(opt.ContainsKey("--dump"), opt("--dump"), Nothing)
 
+        If Not {"none", "even", "odd"}.Contains(opt("--parity").ToLower()) Then Return Usage("bad --parity " & opt("--parity"))
         Dim parity As Parity = CType([Enum].Parse(GetType(Parity), opt("--parity"), True), Parity)
         Dim stopBits As StopBits = If(opt("--stopbits") = "2", StopBits.Two, StopBits.One)
         Dim line As New SerialLine(portName, CInt(opt("--baud")), parity, stopBits, If(opt.ContainsKey("--peer"), opt("--peer"), Nothing))
@@ -71,10 +75,10 @@ Module Program
         Dim buf(511) As Byte
         Do
             Dim n As Integer = line.Read(buf)
+            table.ReloadIfChanged(False)
             If n = 0 Then
                 Protocol.Silence()
-                table.ReloadIfChanged(False)
-                If Not IO.File.Exists(portName) Then Return 0 ' the pty pair is gone
+                If Not File.Exists(portName) Then Return 0 ' the pty pair is gone
             ElseIf Not line.PeerMatches() Then
                 Protocol.Silence()
                 Log("noise ({0} bytes sent at other line settings)", n)
@@ -87,7 +91,7 @@ Module Program
 
     Private Function Usage(msg As String) As Integer
         Console.Error.WriteLine("ModbusSlave: " & msg)
-        Console.Error.WriteLine("usage: ModbusSlave.exe PORT [--address N] [--baud N] [--parity none|even|odd] [--stopbits 1|2] [--peer PATH] [--mode s401] [--fw N] [--size N] [--reg N=V]... [--data FILE] [--dump FILE] [--verbose]")
+        Console.Error.WriteLine("usage: ModbusSlave.exe PORT [--address N] [--baud N] [--parity none|even|odd] [--stopbits 1|2] [--peer PATH] [--mode s401] [--fw N] [--size N] [--reg N=V]... [--data FILE] [--dump FILE] [--verbose] [--bad-crc]")
         Return 2
     End Function
 

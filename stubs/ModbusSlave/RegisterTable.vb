@@ -1,14 +1,11 @@
 ' Part of the S401 device stand-in: its table of holding registers, what is written stays and is
-' read back. Registers are also set from "N=V" lines (--reg, the data file) and the table is
-' dumped as such lines for the tests and for a look by hand.
-Imports System.IO
-
+' read back. Registers are also set from "N=V" lines (--reg, the data file, read again whenever it
+' changes) and the table is dumped as such lines for the tests and for a look by hand.
 Public Class RegisterTable
 
     Public ReadOnly Values As Integer()
     Public DataPath As String
     Public DumpPath As String
-    Private dataLines As New Dictionary(Of Integer, Integer)
     Private dataText As String
     Private nextCheck As Date
 
@@ -51,8 +48,8 @@ Public Class RegisterTable
     End Function
 
     ''' <summary>
-    ''' Reads the data file again when its text changed (at most every 200 ms unless forced) and sets
-    ''' the registers of the lines that are new or changed since the last read, then dumps the table.
+    ''' Reads the data file again when its text changed (looked at every 200 ms unless forced) and sets
+    ''' the registers of all its lines, then dumps the table.
     ''' </summary>
     Public Sub ReloadIfChanged(force As Boolean)
         If Not force AndAlso Date.Now < nextCheck Then Return
@@ -66,18 +63,9 @@ Public Class RegisterTable
             End Try
             If text <> dataText Then
                 dataText = text
-                Dim lines As New Dictionary(Of Integer, Integer)
                 For Each l In text.Split(ControlChars.Lf)
-                    Dim reg, value As Integer
-                    If Parse(l, reg, value) AndAlso reg >= 0 AndAlso reg < Size Then lines(reg) = value
+                    If Apply(l) Then Program.Log("data file: {0}", l.Trim())
                 Next
-                For Each kv In lines
-                    If Not dataLines.ContainsKey(kv.Key) OrElse dataLines(kv.Key) <> kv.Value Then
-                        Values(kv.Key) = kv.Value
-                        Program.Log("data file: {0}={1}", kv.Key, kv.Value)
-                    End If
-                Next
-                dataLines = lines
                 force = True
             End If
         End If

@@ -16,6 +16,8 @@ Public Class RtuSlave
 
     Public Address As Integer
     Public Table As RegisterTable
+    ''' <summary>Answers go out with a wrong CRC (a line fault).</summary>
+    Public BadCrc As Boolean
     ''' <summary>Handlers by function code: request without CRC in, answer without CRC out (Nothing: no answer).</summary>
     Public Handlers As New Dictionary(Of Byte, Func(Of Byte(), Byte()))
     Private ReadOnly buffer As New List(Of Byte)
@@ -54,7 +56,7 @@ Public Class RtuSlave
             If frame(0) = Address AndAlso Handlers.ContainsKey(frame(1)) Then answer = Handlers(frame(1))(request)
             Program.Log("rx {0}{1}", Hex(frame), If(answer Is Nothing, "  (no answer)", ""))
             If answer IsNot Nothing Then
-                Dim crc As Integer = CRC16(answer, answer.Length)
+                Dim crc As Integer = CRC16(answer, answer.Length) Xor If(BadCrc, &HFFFF, 0)
                 answer = answer.Concat({CByte(crc And 255), CByte(crc >> 8)}).ToArray()
                 Program.Log("tx {0}", Hex(answer))
                 out.AddRange(answer)

@@ -2,8 +2,6 @@
 ' SerialPort (stubs/ptyshim preloaded). A pty carries bytes at any setting, so the line settings
 ' the program chose are read from its end of the pair (--peer) the way stubs/ptyshim leaves them
 ' there: the speed, CMSPAR for parity on, PARODD for odd. Frames sent at other settings are noise.
-Imports System.IO.Ports
-Imports System.Runtime.InteropServices
 
 Public Class SerialLine
 
@@ -30,15 +28,19 @@ Public Class SerialLine
         Me.peer = peer
         port = New SerialPort(name, baud, parity, 8, stopBits) With {.ReadTimeout = Gap}
         port.Open()
+        port.DiscardInBuffer() ' bytes sent before the device was on
     End Sub
 
     ''' <summary>Bytes received into buf; 0 after a silence of Gap ms.</summary>
     Public Function Read(buf As Byte()) As Integer
+        Dim t0 As Date = Date.Now
         Try
             Return port.Read(buf, 0, buf.Length)
         Catch ex As TimeoutException
-            Return 0
+        Catch ex As IO.IOException ' e.g. EAGAIN, or the pair is gone (the caller checks)
         End Try
+        If (Date.Now - t0).TotalMilliseconds < Gap \ 2 Then Threading.Thread.Sleep(Gap)
+        Return 0
     End Function
 
     Public Sub Write(data As Byte())
