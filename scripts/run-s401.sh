@@ -6,7 +6,8 @@
 #     e.g. scripts/run-s401.sh --address 5 --baud 19200 --parity even --fw 4 --reg 41=123
 #   Stand-in options (defaults): --address 1 --baud 38400 --parity none --stopbits 1 --fw 3
 #     --reg N=V (set a register, repeatable) --data FILE (N=V lines)
-#   Env: S401_TTY (ttyUSB number, 0), S401_ADDRESS, S401_BAUD, S401_PARITY (defaults of the options).
+#   Env: S401_TTY (ttyUSB number, 0), S401_ADDRESS, S401_BAUD, S401_PARITY (defaults of the options),
+#   RUN_PROJECT (the program to start; scripts/run-zlink1.sh sets it to the Z-LINK1 program).
 #
 # While it runs: /tmp/s401-$S401_TTY.dump holds the stand-in's registers (N=V, zeros left out),
 # lines N=V added to /tmp/s401-$S401_TTY.data change its registers, /tmp/s401-$S401_TTY.log is its log.
@@ -18,10 +19,11 @@ n=${S401_TTY:-0}
 link=/dev/ttyUSB$n
 dev=/tmp/s401-dev-$n
 tmp=/tmp/s401-$n
-exe=$root/002_WindowsApplication1/src/bin/Debug/net48/WindowsApplication1.exe
+proj=${RUN_PROJECT:-002_WindowsApplication1/src/WindowsApplication1.vbproj}
+exe=$root/$(dirname $proj)/bin/Debug/net48/$(basename $proj .vbproj).exe
 
 flock /tmp/build.lock dotnet build stubs/ModbusSlave/ModbusSlave.vbproj -v q -nologo
-flock /tmp/build.lock dotnet build 002_WindowsApplication1/src/WindowsApplication1.vbproj -v q -nologo
+flock /tmp/build.lock dotnet build $proj -v q -nologo
 gcc -shared -fPIC -o stubs/ptyshim/ptyshim.so stubs/ptyshim/ptyshim.c -ldl
 shim=$root/stubs/ptyshim/ptyshim.so
 

@@ -19,6 +19,7 @@ Public Class DialogsTests
                    Dim ini = clsModuleIniList.Items.First(Function(m) m.ListRegisterRead.Count > 0)
                    Dim modulo As New clsModule(ini, 1)
                    lettura = clsLettura.Initialize(ini.ListRegisterRead(0), modulo)
+                   clsS401cfg.ListLetture.Clear()
                    clsS401cfg.ListLetture.Add(lettura)
                    Dim list As New ucS401letture()
                    host = New Form With {.ClientSize = list.Size}

@@ -88,17 +88,23 @@ Public Module Ui
 
     ''' <summary>
     ''' The next file or folder dialog (under Mono a form that holds its CommonDialog) is answered
-    ''' OK with path, or Cancel when path is Nothing.
+    ''' with path as a user does (file name typed, then Open or Save), or Cancel when path is Nothing.
     ''' </summary>
     Public Sub AnswerFileDialog(path As String)
         OnDialog(Sub(f)
                      Dim d = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-                     If TypeOf d Is FileDialog Then
-                         LastDialogFolder = DirectCast(d, FileDialog).InitialDirectory
-                         If path IsNot Nothing Then DirectCast(d, FileDialog).FileName = path
-                     Else
+                     If TypeOf d Is FolderBrowserDialog Then
                          LastDialogFolder = DirectCast(d, FolderBrowserDialog).SelectedPath
                          If path IsNot Nothing Then DirectCast(d, FolderBrowserDialog).SelectedPath = path
+                     Else
+                         LastDialogFolder = DirectCast(d, FileDialog).InitialDirectory
+                         If path IsNot Nothing Then
+                             For Each c In f.Controls.OfType(Of ComboBox)().Where(Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.DropDownStyle = ComboBoxStyle.DropDown)
+                                 c.Text = path
+                             Next
+                             f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                             Return
+                         End If
                      End If
                      f.DialogResult = If(path Is Nothing, DialogResult.Cancel, DialogResult.OK)
                  End Sub)
@@ -121,12 +127,14 @@ Public Module Ui
     End Property
 
     Private busy As Boolean
+    Private ReadOnly answered As New HashSet(Of Form)
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)
         If busy Then Return
+        ' a dialog is handed on once each time it is shown (Mono shows a file dialog's form again)
+        answered.RemoveWhere(Function(x) Not x.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            If f.Modal AndAlso f.Visible AndAlso Not Object.Equals(f.Tag, "answered") Then
+            If f.Modal AndAlso f.Visible AndAlso answered.Add(f) Then
                 busy = True
-                f.Tag = "answered"
                 If TypeOf f Is WindowsApplication1.frmVisualizzaMessaggio Then
                     Messages.Add(DirectCast(f, WindowsApplication1.frmVisualizzaMessaggio).txtMsg.Text)
                 End If

@@ -6,10 +6,10 @@ Public Class ZLinkDeviceTests
 
     <Fact>
     Public Sub ManualSearchConnects()
-        Using dev As New ZLinkUi.StandIn(81)
+        Using dev = ZLinkUi.StandIn(81)
             Ui.Reset()
             Dim f = ZLinkUi.StartZLink()
-            ZLinkUi.Connect(f, dev.Port)
+            ZLinkUi.Connect(f, dev.PortName)
             Assert.Equal({EasyZLINK1.My.Resources.ConnessoaZ}, Ui.Messages)
             Ui.Run(Sub()
                        Assert.True(ZLinkUi.Shows(f, f.btnRicercaMan))
@@ -25,10 +25,10 @@ Public Class ZLinkDeviceTests
         IO.File.Copy(ZLinkUi.SamplePath(), cfg)
         ' a 16-character name fills its 9 registers with no terminator
         clsINI.INI_SCRIVI(cfg, "DIGITAL 1", "DST NAME", "ABCDEFGHIJKLMNOP")
-        Using dev As New ZLinkUi.StandIn(82)
+        Using dev = ZLinkUi.StandIn(82)
             Ui.Reset()
             Dim f = ZLinkUi.StartZLink()
-            ZLinkUi.Connect(f, dev.Port)
+            ZLinkUi.Connect(f, dev.PortName)
             ZLinkUi.LoadConfig(f, cfg)
             Dim sent = ZLinkUi.TempCfg()
             ZLinkUi.SaveConfig(f, sent)
@@ -40,11 +40,11 @@ Public Class ZLinkDeviceTests
             ' digital point 1 from register 1100: source device 2 and "DI-8 ..." (device high, first character low,
             ' then two characters a register), destination device 3 and the long name from 1109 to 1117
             Assert.Equal({2 * 256 + Asc("D"), Asc("I") * 256 + Asc("-"), 3 * 256 + Asc("A"), Asc("B") * 256 + Asc("C"), Asc("P") * 256},
-                         {dev.Reg(1100), dev.Reg(1101), dev.Reg(1109), dev.Reg(1110), dev.Reg(1117)})
+                         {dev.Register(1100), dev.Register(1101), dev.Register(1109), dev.Register(1110), dev.Register(1117)})
 
             Ui.Reset()
             f = ZLinkUi.StartZLink()
-            ZLinkUi.Connect(f, dev.Port)
+            ZLinkUi.Connect(f, dev.PortName)
             Ui.Run(Sub()
                        ZLinkUi.GoToPage(f, StatiWizard.CONFIGURAZIONE)
                        f.btnLeggiCfg.PerformClick()
@@ -70,15 +70,15 @@ Public Class ZLinkDeviceTests
                End Sub)
         Assert.Empty(Ui.Messages)
         ' a device: found on its port, reported, and the configuration sent
-        Using dev As New ZLinkUi.StandIn(83)
+        Using dev = ZLinkUi.StandIn(83)
             Ui.Run(Sub()
                        ZLinkUi.GoToPage(f, StatiWizard.CONFIGFINE)
                        f.btnInviaCfg.PerformClick()
                        Assert.Equal(EasyZLINK1.My.Resources.StConnesso & "7", f.txtStato.Text)
-                       Assert.Equal(dev.Port, f.cmbModbusCom.SelectedItem)
+                       Assert.Equal(dev.PortName, f.cmbModbusCom.SelectedItem)
                    End Sub)
             Assert.Equal({EasyZLINK1.My.Resources.InvioOk}, Ui.Messages)
-            Assert.Equal({3, 2}, {dev.Reg(1016), dev.Reg(1017)})
+            Assert.Equal({3, 2}, {dev.Register(1016), dev.Register(1017)})
         End Using
     End Sub
 
@@ -87,17 +87,16 @@ Public Class ZLinkDeviceTests
         ' 20 digital points at positions 0-19, 24 analog at 20-43; position p has marks p Mod 4
         ' (bit 0 read failure, bit 1 write failure) in register 202 + p \ 8: positions 0-3 of a
         ' register in its high byte, 4-7 in its low byte, from the lowest bits up
-        Dim cfg = ZLinkUi.ConfigWith(20, 24)
         Dim regs(7) As Integer
         For p As Integer = 0 To 43
             Dim bit As Integer = If(p Mod 8 < 4, 8 + 2 * (p Mod 8), 2 * (p Mod 8 - 4))
             regs(p \ 8) = regs(p \ 8) Or ((p Mod 4) << bit)
         Next
-        Dim lines = Function(cntRead As Integer) {"200=" & cntRead, "201=5"}.Concat(regs.Select(Function(v, i) (202 + i) & "=" & v)).ToArray()
-        Using dev As New ZLinkUi.StandIn(84, lines(3))
+        Dim args = {"200=3", "201=5"}.Concat(regs.Select(Function(v, i) (202 + i) & "=" & v)).Select(Function(l) "--reg " & l)
+        Using dev = ZLinkUi.StandIn(84, String.Join(" ", args))
             Ui.Reset()
             Dim f = ZLinkUi.StartZLink()
-            ZLinkUi.LoadConfig(f, cfg)
+            ZLinkUi.LoadConfig(f, ZLinkUi.ConfigWith(20, 24))
             Ui.Run(Sub()
                        f.ButtonHome.PerformClick()
                        f.btnStartTest.PerformClick()
@@ -113,13 +112,13 @@ Public Class ZLinkDeviceTests
                            Assert.Equal(If((p Mod 4 And 1) <> 0, "FAIL", "OK") & If((p Mod 4 And 2) <> 0, "FAIL", "OK"), it.SubItems(3).Text & it.SubItems(4).Text)
                        Next
                    End Sub)
-            IO.File.WriteAllLines(dev.Data, lines(9))
+            dev.SetRegister(200, 9)
             WaitFor(Function() f.txtTestCntFailRead.Text = "9")
-            ' the clear buttons send the commands 7 and 8 to the command register 100
+            ' the clear buttons zero the device's counters (commands 7 and 8 in register 100)
             Ui.Run(Sub() f.btnTestAzzeraCntFailRead.PerformClick())
-            WaitFor(Function() dev.Reg(100) = 7)
+            WaitFor(Function() dev.Register(200) = 0 AndAlso f.txtTestCntFailRead.Text = "0")
             Ui.Run(Sub() f.btnTestAzzeraCntFailWrite.PerformClick())
-            WaitFor(Function() dev.Reg(100) = 8)
+            WaitFor(Function() dev.Register(201) = 0 AndAlso f.txtTestCntFailWrite.Text = "0")
             Ui.Run(Sub()
                        f.btnIndietro.PerformClick()
                        Assert.False(f.Timer8.Enabled)

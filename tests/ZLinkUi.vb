@@ -24,18 +24,6 @@ Public Module ZLinkUi
                       End Function)
     End Function
 
-    ''' <summary>The next file dialog (Open or Save) is answered with the file path.</summary>
-    Public Sub AnswerFile(path As String)
-        Ui.OnDialog(Sub(d)
-                        For Each c As Control In d.Controls
-                            If c.GetType() Is GetType(ComboBox) AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = path
-                        Next
-                        For Each c As Control In d.Controls
-                            If TypeOf c Is Button AndAlso (c.Text = "Open" OrElse c.Text = "Save") Then DirectCast(c, Button).PerformClick()
-                        Next
-                    End Sub)
-    End Sub
-
     ''' <summary>On the UI thread: Home, Configuration on the main menu, then Next up to the page of stato.</summary>
     Public Sub GoToPage(f As Procedura_guidata, stato As StatiWizard)
         f.ButtonHome.PerformClick()
@@ -46,7 +34,7 @@ Public Module ZLinkUi
     End Sub
 
     Public Sub LoadConfig(f As Procedura_guidata, path As String)
-        AnswerFile(path)
+        Ui.AnswerFileDialog(path)
         Ui.Run(Sub()
                    GoToPage(f, StatiWizard.CONFIGURAZIONE)
                    f.btnLoadFile.PerformClick()
@@ -54,7 +42,7 @@ Public Module ZLinkUi
     End Sub
 
     Public Sub SaveConfig(f As Procedura_guidata, path As String)
-        AnswerFile(path)
+        Ui.AnswerFileDialog(path)
         Ui.Run(Sub()
                    GoToPage(f, StatiWizard.CONFIGFINE)
                    f.btnSaveCfgFile.PerformClick()
@@ -112,55 +100,9 @@ Public Module ZLinkUi
                End Sub)
     End Sub
 
-    ''' <summary>
-    ''' The device stand-in (stubs/ModbusSlave) on the far end of a socat pty pair whose near end,
-    ''' Port, the program opens: 9600 baud, 2 stop bits, address 1, answering as the Z-LINK1
-    ''' (registers 0 and 1: deviceID_ZLINK1 and firmware 7). Data is its data file ("N=V" lines,
-    ''' read again when changed), Dump the file where it writes its registers.
-    ''' </summary>
-    Public Class StandIn
-        Implements IDisposable
-        Public ReadOnly Port As String
-        Public ReadOnly Data As String = IO.Path.GetTempFileName()
-        Public ReadOnly Dump As String = IO.Path.GetTempFileName() & ".dump"
-        Private ReadOnly socat, slave As Process
-
-        Public Sub New(n As Integer, ParamArray regs() As String)
-            Port = "/dev/ttyUSB" & n
-            Dim dev = "/tmp/zlink-dev" & n
-            For Each link In {Port, dev}
-                IO.File.Delete(link) ' left by an earlier run, it may point at a pty reused since
-            Next
-            socat = Process.Start(New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", Port, dev)) With {.UseShellExecute = False})
-            Dim until = Date.Now.AddSeconds(10)
-            Do Until (IO.File.Exists(Port) AndAlso IO.File.Exists(dev)) OrElse Date.Now > until
-                Threading.Thread.Sleep(50)
-            Loop
-            IO.File.WriteAllLines(Data, regs)
-            Dim root = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
-            Dim exe = IO.Path.Combine(root, "stubs", "ModbusSlave", "bin", "Debug", "net48", "ModbusSlave.exe")
-            slave = Process.Start(New ProcessStartInfo("mono", String.Format("""{0}"" {1} --peer {2} --baud 9600 --stopbits 2 --size 4096 --reg 0=0x5A31 --reg 1=7 --data {3} --dump {4}",
-                                                                             exe, dev, Port, Data, Dump)) With {.UseShellExecute = False})
-            Do Until IO.File.Exists(Dump) OrElse Date.Now > until
-                Threading.Thread.Sleep(50)
-            Loop
-        End Sub
-
-        ''' <summary>The stand-in's register r as last dumped (0 when not listed).</summary>
-        Public Function Reg(r As Integer) As Integer
-            For Each l In IO.File.ReadAllLines(Dump)
-                If l.StartsWith(r & "=") Then Return CInt(l.Substring(l.IndexOf("=") + 1))
-            Next
-            Return 0
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            ' socat is ended with SIGTERM so that it removes its links; the stand-in ends with the pair
-            Process.Start("kill", CStr(socat.Id)).WaitForExit()
-            For Each p In {socat, slave}
-                If Not p.WaitForExit(5000) Then p.Kill()
-            Next
-        End Sub
-    End Class
+    ''' <summary>The device stand-in started as a Z-LINK1 (9600 baud, 2 stop bits, address 1, firmware 7).</summary>
+    Public Function StandIn(tty As Integer, Optional extraArgs As String = "") As DeviceStandIn
+        Return New DeviceStandIn(tty, baud:=9600, extraArgs:="--stopbits 2 --mode zlink1 --fw 7 " & extraArgs)
+    End Function
 
 End Module

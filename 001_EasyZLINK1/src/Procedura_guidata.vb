@@ -329,6 +329,7 @@ Partial Public Class Procedura_guidata
 
             ElseIf (result = HexImage.FileOpenResult.ReadError) Then
                 fileOk = False
+                visualizzaMsg(My.Resources.HexFail)
 
 
             End If
@@ -378,6 +379,7 @@ Partial Public Class Procedura_guidata
 
 
             barUpdate.Visible = True
+            stopUpdate.Visible = True
             serialCommProc.DeleteAll()
 
         Else
@@ -518,6 +520,7 @@ Partial Public Class Procedura_guidata
 
         End If
         barUpdate.Visible = False
+        stopUpdate.Visible = False
         btnAvanti.Enabled = False
         btnIndietro.Enabled = True
         ButtonHome.Enabled = True

@@ -223,7 +223,7 @@ Public Class SerialCommandProcessor
         m(6) = CByte(crc And &HFF)
         m(7) = CByte(crc >> 8)
         SyncLock lk
-            Transmit(m)
+            If port IsNot Nothing Then port.Write(m, 0, m.Length)
         End SyncLock
     End Sub
 

@@ -775,7 +775,7 @@ Partial Public Class Procedura_guidata
                     cmbModbusCom.SelectedIndex = i
                     cmbModbusParity.SelectedIndex = 0
                     numModbusAddr.Value = 1
-                    cmbModbusBaud.SelectedIndex = 6
+                    cmbModbusBaud.SelectedIndex = 2 '38400, the rate that answered
                     showStato()
                     Return True
                 End If

@@ -777,8 +777,8 @@ Partial Public Class Procedura_guidata
 
     Private Sub btnReset_Click(sender As System.Object, e As System.EventArgs) Handles btnReset.Click
         Try
-            ' Polling is stopped so it does not use the port during the reset. It is restarted on
-            ' both the normal and the error path.
+            ' Polling is stopped so it does not use the port during the reset. It is restarted when
+            ' the reset is cancelled and on the error path, not after a reset.
             Timer4.Stop()
             If visualizzaConfermaMsg(My.Resources.Factory) Then
                 loadCfgDefFromFile()
@@ -796,6 +796,7 @@ Partial Public Class Procedura_guidata
                 btnAvanti.Enabled = False
                 btnIndietro.Enabled = False
                 nuovaTab()
+                Exit Sub
             End If
             Timer4.Start()
 

@@ -505,11 +505,12 @@ Partial Class Procedura_guidata
         'listaModuli
         Me.listaModuli.Location = New System.Drawing.Point(20, 40)
         Me.listaModuli.Name = "listaModuli"
-        Me.listaModuli.Size = New System.Drawing.Size(200, 480)
+        Me.listaModuli.Size = New System.Drawing.Size(230, 480)
+        Me.listaModuli.BackColor = System.Drawing.Color.DimGray
         'UcS401cfgMasterBus1
-        Me.UcS401cfgMasterBus1.Location = New System.Drawing.Point(240, 40)
+        Me.UcS401cfgMasterBus1.Location = New System.Drawing.Point(270, 40)
         Me.UcS401cfgMasterBus1.Name = "UcS401cfgMasterBus1"
-        Me.UcS401cfgMasterBus1.Size = New System.Drawing.Size(700, 200)
+        Me.UcS401cfgMasterBus1.Size = New System.Drawing.Size(690, 200)
         Me.UcS401cfgMasterBus1.AllowDrop = True
         'TabPage8 (ConfigModuliBus)
         Me.TabPage8.Name = "TabPage8"

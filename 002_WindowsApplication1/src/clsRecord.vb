@@ -398,6 +398,9 @@ Public Class clsLettura
                     Case 3
                         lettura.tipoDato = CInt(clsLettura.EnumTipiDatoS401numero.FloatLSWType)
                 End Select
+                lettura.tipoScalaIsFloat = (flags And 32) <> 0
+                lettura.tipoOffsetIsFloat = (flags And 64) <> 0
+                lettura.mediaOn = (flags And 128) <> 0
                 If (flags And 32) <> 0 Then
                     Dim valoreScale(1) As Integer
                     Array.Copy(register, 4, valoreScale, 0, 2)

@@ -13,7 +13,7 @@ Public Class frmConfigModulofInfo
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         MinimizeBox = False
-        StartPosition = FormStartPosition.CenterParent
+        StartPosition = FormStartPosition.CenterScreen
         txtInfo.Multiline = True
         txtInfo.ReadOnly = True
         txtInfo.ScrollBars = ScrollBars.Vertical

@@ -145,6 +145,7 @@ Public Class ucS401ScrittureItem
             _backColor = IIf(_selected, ColorSelected, ColorUnselected)
             StartDrag()
             DoDragDrop(Me, DragDropEffects.Move)
+            EndDrag() ' a click or a drop outside the list never reaches the list's DragDrop
         End If
     End Sub
     Public Sub EndDrag()

@@ -232,6 +232,7 @@ Public Class ucS401funzioneItem
             ' Returns only when the drag ends; the row keeps the drag colors until EndDrag is
             ' called.
             Me.DoDragDrop(Me, DragDropEffects.Move)
+            EndDrag() ' a click or a drop outside the list never reaches the list's DragDrop
         End If
     End Sub
 

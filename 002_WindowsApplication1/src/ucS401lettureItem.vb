@@ -151,6 +151,7 @@ Public Class ucS401lettureItem
       _backColor = IIf(_selected, ColorSelected, ColorUnselected)
       StartDrag()
       DoDragDrop(Me, DragDropEffects.Move)
+      EndDrag() ' a click or a drop outside the list never reaches the list's DragDrop
     End If
   End Sub
 

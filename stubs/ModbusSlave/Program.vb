@@ -1,8 +1,9 @@
 ' Stand-in for the S401 device: a Modbus RTU slave (functions 03, 06, 16) on one end of a socat pty
 ' pair, answering from its own table of holding registers. Run under mono with stubs/ptyshim preloaded.
+' With --mode zlink1 it stands for the Z-LINK1 instead, with its bootloader (ZLink1Bootloader.vb).
 '
 '   mono ModbusSlave.exe PORT [--address 1] [--baud 38400] [--parity none|even|odd] [--stopbits 1|2]
-'        [--peer /dev/ttyUSBnn] [--mode s401] [--fw 3] [--size 1024] [--reg N=V]... [--data FILE]
+'        [--peer /dev/ttyUSBnn] [--mode s401|zlink1] [--fw 3] [--size 4096] [--reg N=V]... [--data FILE]
 '        [--dump FILE] [--verbose] [--bad-crc]
 '
 ' PORT: this end of the pair. --peer: the other end (the program's); when given, a frame sent from
@@ -21,7 +22,7 @@ Module Program
     Function Main(args As String()) As Integer
         Dim opt As New Dictionary(Of String, String) From {
             {"--address", "1"}, {"--baud", "38400"}, {"--parity", "none"}, {"--stopbits", "1"},
-            {"--mode", "s401"}, {"--fw", "3"}, {"--size", "1024"}}
+            {"--mode", "s401"}, {"--fw", "3"}, {"--size", "4096"}}
         Dim regs As New List(Of String)
         Dim badCrc As Boolean
         Dim portName As String = Nothing
@@ -55,10 +56,25 @@ Module Program
                 For r As Integer = 100 To 359
                     table.Values(r) = &HFFFF
                 Next
+            Case "zlink1"
+                ' identity checked by the program: register 0 = 0x5A31, register 1 = the firmware
+                ' version (the build of the application in its flash; 65535: none, the bootloader runs)
+                table.Values(0) = &H5A31
+                table.Values(1) = CInt(opt("--fw"))
+                ' the application's command register 100: 7 clears the read-failure counter (200), 8 the
+                ' write-failure counter (201); the test registers from 200 are set with --reg or --data
+                Dim write As Func(Of Byte(), Byte()) = slave.Handlers(6)
+                slave.Handlers(6) = Function(f As Byte()) As Byte()
+                                        Dim answer As Byte() = write(f)
+                                        Dim cmd As Integer = f(4) * 256 + f(5)
+                                        If answer IsNot Nothing AndAlso f(2) * 256 + f(3) = 100 AndAlso (cmd = 7 OrElse cmd = 8) Then table.Write(193 + cmd, {0})
+                                        Return answer
+                                    End Function
+                Protocol = ZLink1Bootloader.Attach(slave, CInt(opt("--fw")))
             Case Else
                 Return Usage("unknown mode " & opt("--mode"))
         End Select
-        Protocol = slave
+        If Protocol Is Nothing Then Protocol = slave
         For Each r In regs
             If Not table.Apply(r) Then Return Usage("bad --reg " & r)
         Next
@@ -91,7 +107,7 @@ Module Program
 
     Private Function Usage(msg As String) As Integer
         Console.Error.WriteLine("ModbusSlave: " & msg)
-        Console.Error.WriteLine("usage: ModbusSlave.exe PORT [--address N] [--baud N] [--parity none|even|odd] [--stopbits 1|2] [--peer PATH] [--mode s401] [--fw N] [--size N] [--reg N=V]... [--data FILE] [--dump FILE] [--verbose] [--bad-crc]")
+        Console.Error.WriteLine("usage: ModbusSlave.exe PORT [--address N] [--baud N] [--parity none|even|odd] [--stopbits 1|2] [--peer PATH] [--mode s401|zlink1] [--fw N] [--size N] [--reg N=V]... [--data FILE] [--dump FILE] [--verbose] [--bad-crc]")
         Return 2
     End Function
 
