@@ -224,14 +224,7 @@ Partial Public Class Procedura_guidata
     ''' </summary>
     Private Function sendModbusToBL(b As Boolean) As Boolean
         Try
-            If mCom.Serial_isOpen Then
-                mCom.Serial_Close()
-            End If
-            mCom.Serial_Open(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), 9600, IO.Ports.Parity.None, 8, IO.Ports.StopBits.Two, 500, IO.Ports.Handshake.None)
-            mRtu.Modbus_setSerial(mCom)
-            mRtu.nRetry = 3
-            mRtu.Address = 1
-            mRtu.Timeout = 1000
+            apriZLINK1()
             Dim r() As Byte = mRtu.Write_Single_Register(100, cmdBootloader)
             mCom.Serial_Close()
             If r.Length = 0 Then
