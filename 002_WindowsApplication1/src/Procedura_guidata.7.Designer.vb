@@ -512,6 +512,7 @@ Partial Class Procedura_guidata
         Me.UcS401cfgMasterBus1.Name = "UcS401cfgMasterBus1"
         Me.UcS401cfgMasterBus1.Size = New System.Drawing.Size(690, 200)
         Me.UcS401cfgMasterBus1.AllowDrop = True
+        Me.UcS401cfgMasterBus1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         'TabPage8 (ConfigModuliBus)
         Me.TabPage8.Name = "TabPage8"
         Me.TabPage8.Text = "ConfigModuliBus"
