@@ -118,14 +118,6 @@ Public Module Ui
         Messages.Clear()
     End Sub
 
-    Public ReadOnly Property PendingAnswers As Integer
-        Get
-            SyncLock dialogHandlers
-                Return dialogHandlers.Count
-            End SyncLock
-        End Get
-    End Property
-
     Private busy As Boolean
     Private ReadOnly answered As New HashSet(Of Form)
     Private Sub AnswerDialogs(sender As Object, e As EventArgs)

@@ -67,7 +67,7 @@ Module Program
                 slave.Handlers(6) = Function(f As Byte()) As Byte()
                                         Dim answer As Byte() = write(f)
                                         Dim cmd As Integer = f(4) * 256 + f(5)
-                                        If answer IsNot Nothing AndAlso f(2) * 256 + f(3) = 100 AndAlso (cmd = 7 OrElse cmd = 8) Then table.Write(193 + cmd, {0})
+                                        If answer IsNot Nothing AndAlso f(2) * 256 + f(3) = 100 AndAlso (cmd = 7 OrElse cmd = 8) Then table.Write(If(cmd = 7, 200, 201), {0})
                                         Return answer
                                     End Function
                 Protocol = ZLink1Bootloader.Attach(slave, CInt(opt("--fw")))
