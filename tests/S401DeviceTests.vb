@@ -115,6 +115,7 @@ Public Class S401DeviceTests
             Ui.Run(Sub()
                        f.btnAvanti.PerformClick()
                        f.btnOffline.PerformClick()
+                       f.btnAvanti.PerformClick() ' the model page: S401
                    End Sub)
             S401FileTests.LoadFile(f, S401FileTests.FullFile())
             Ui.Run(Sub() f.btnSendS311A.PerformClick())
@@ -168,7 +169,7 @@ Public Class S401DeviceTests
                        Assert.False(f.pBar3.Visible)
                    End Sub)
             Assert.Equal({R.SendErr}, Ui.Messages)
-            Assert.Equal(0, dev.Register(3))
+            Assert.Equal(&H3200, dev.Register(3)) ' still the factory master timeout: nothing written
         End Using
     End Sub
 

@@ -75,6 +75,7 @@ PASSWORD MENU=42
         Ui.Run(Sub()
                    f.btnAvanti.PerformClick()
                    f.btnOffline.PerformClick()
+                   f.btnAvanti.PerformClick() ' the model page: S401
                    Assert.False(f.btnTestCfg.Enabled)
                    Assert.False(f.btnLoadS311A.Enabled)
                End Sub)

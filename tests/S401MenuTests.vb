@@ -49,6 +49,7 @@ Public Class S401MenuTests
             Ui.Run(Sub()
                        f.btnAvanti.PerformClick()
                        f.btnOffline.PerformClick()
+                       f.btnAvanti.PerformClick() ' the model page: S401
                        f.btnModCfg.PerformClick()
                        f.btnLoadFile.PerformClick()
                    End Sub)

@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Drawing
+Imports System.IO
 Imports System.Reflection
 Imports WindowsApplication1
 Imports R = WindowsApplication1.My.Resources.Resources
@@ -11,13 +12,14 @@ Imports R = WindowsApplication1.My.Resources.Resources
 Public Class WizardTests
     Implements IDisposable
 
-    ''' <summary>The configuration is shared: each test leaves it empty for the others.</summary>
+    ''' <summary>The configuration is shared: each test leaves it empty, of the first model, for the others.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.Run(Sub()
                    clsS401cfg.ListModuli.Clear()
                    clsS401cfg.ListLetture.Clear()
                    clsS401cfg.ListFunzioni.Clear()
                    clsS401cfg.ListScritture.Clear()
+                   globals.currentModel = globals.EnumS401models.v1
                End Sub)
     End Sub
 
@@ -33,13 +35,19 @@ Public Class WizardTests
         Fire(bus, "OnDragDrop", New DragEventArgs(New DataObject(f.listaModuli.items(i)), 0, p.X, p.Y, DragDropEffects.Copy, DragDropEffects.Copy))
     End Sub
 
-    ''' <summary>Next, Work offline, New configuration, Next: the bus page with these modules dropped.</summary>
     Private Shared Function ToBus(ParamArray modules As Integer()) As Procedura_guidata
+        Return ToBusOfModel(0, modules)
+    End Function
+
+    ''' <summary>Next, Work offline, the model (0 S401, 1 S401 v2, 2 S401 v3), Next, New configuration, Next: the bus page with these modules dropped.</summary>
+    Private Shared Function ToBusOfModel(model As Integer, ParamArray modules As Integer()) As Procedura_guidata
         Ui.Reset()
         Dim f = Ui.StartS401()
         Ui.Run(Sub()
                    f.btnAvanti.PerformClick()
                    f.btnOffline.PerformClick()
+                   f.cmbOffline.SelectedIndex = model
+                   f.btnAvanti.PerformClick()
                    f.btnNuovaCfg.Select() ' as a mouse click does: the page that goes away holds the focus
                    f.btnNuovaCfg.PerformClick()
                    f.btnAvanti.PerformClick()
@@ -295,6 +303,33 @@ Public Class WizardTests
                                 clsS401cfg.ListLetture.Select(Function(x) x.encode())).Concat(
                                 clsS401cfg.ListFunzioni.Select(Function(x) x.encode())).Concat(
                                 clsS401cfg.ListScritture.Select(Function(x) x.encode())))))
+    End Sub
+
+    ''' <summary>
+    ''' Work offline opens the model page: Back returns to the connection page; S401 v2 chosen there is
+    ''' the model of the new configuration saved from the completed page.
+    ''' </summary>
+    <Fact>
+    Public Sub OfflineModelReachesTheSavedFile()
+        Ui.Reset()
+        Dim f = Ui.StartS401()
+        Ui.Run(Sub()
+                   f.btnAvanti.PerformClick()
+                   f.btnOffline.PerformClick()
+                   Assert.Same(f.TabPage19, f.TabControl1.TabPages(0))
+                   f.btnIndietro.PerformClick()
+                   Assert.Same(f.TabPage2, f.TabControl1.TabPages(0))
+               End Sub)
+        f = ToBusOfModel(1, 0)
+        Click(f.btnAvanti, 2)
+        Pick(f.UcS401RWBus1, 0, "USR-HREG")
+        Ui.Answer(False)
+        Ui.Answer(False)
+        Click(f.btnAvanti, 3)
+        Dim p = S401FileTests.TempFile()
+        Ui.AnswerFileDialog(p)
+        Click(f.btnSaveCfgFile)
+        Assert.Contains("MODEL=1", File.ReadAllLines(p))
     End Sub
 
     ''' <summary>A master baud that ZC-IO8 lacks marks it not available and takes it off the bus.</summary>

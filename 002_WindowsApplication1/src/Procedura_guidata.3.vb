@@ -95,7 +95,7 @@ Partial Public Class Procedura_guidata
     End Function
 
     Private Sub btnOffline_Click(sender As Object, e As EventArgs) Handles btnOffline.Click
-        stato = EnumStato.MenuConfigurazione
+        stato = EnumStato.SelezioneFirmware
         nuovaTab()
         cmbOffline.SelectedIndex = 0
         btnIndietro.Enabled = True
@@ -278,7 +278,7 @@ Partial Public Class Procedura_guidata
         ' The list configuration is loaded before the INI keys, and the user controls are
         ' initialised only after all values are set.
         clsS401cfg.Load(f)
-        currentModel = clsINI.INI_LEGGI(f, "CONFIGURATION", "MODEL", "")
+        currentModel = clsINI.INI_LEGGI(f, "CONFIGURATION", "MODEL", CInt(currentModel))
         decodeCmb(cmbVisAutoscrollOnOff, clsINI.INI_LEGGI(f, "CONFIGURATION", "AUTOSCROLL_ONOFF", "0"))
         numVisAutoscroll.Value = fromValueStr(clsINI.INI_LEGGI(f, "CONFIGURATION", "AUTOSCROLL", ""))
         Filter_level.Value = fromValueStr(clsINI.INI_LEGGI(f, "CONFIGURATION", "DISPLAY CONTRAST", ""))

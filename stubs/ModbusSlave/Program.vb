@@ -53,6 +53,10 @@ Module Program
                 ' identity checked by the program: high byte 0x25, low byte the firmware revision;
                 ' the reading record slots 100-359 start empty
                 table.Values(0) = &H2500 Or (CInt(opt("--fw")) And 255)
+                ' the configuration it leaves the factory with, as the program's factory reset writes it from
+                ' default.s401: slave address 1, no parity / 9600 baud, delay 0; master 500 ms, no parity /
+                ' 9600 baud, 20 ms; English, 1 measure, contrast 8; autoscroll off; password "0000"
+                Array.Copy({&H100, &H600, &H3200, &H302, &H188, 0, &H3030, &H3030}, 0, table.Values, 1, 8)
                 For r As Integer = 100 To 359
                     table.Values(r) = &HFFFF
                 Next
