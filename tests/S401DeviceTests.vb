@@ -111,12 +111,7 @@ Public Class S401DeviceTests
     Public Sub ConfigurationSentOfflineIsReadBack()
         Using dev As New DeviceStandIn(64, extraArgs:="--reg 165=0x0327")
             Ui.Reset()
-            Dim f = Ui.StartS401()
-            Ui.Run(Sub()
-                       f.btnAvanti.PerformClick()
-                       f.btnOffline.PerformClick()
-                       f.btnAvanti.PerformClick() ' the model page: S401
-                   End Sub)
+            Dim f = Ui.StartS401Offline()
             S401FileTests.LoadFile(f, S401FileTests.FullFile())
             Ui.Run(Sub() f.btnSendS311A.PerformClick())
             Assert.Equal({R.SendOk}, Ui.Messages)

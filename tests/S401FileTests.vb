@@ -71,11 +71,8 @@ PASSWORD MENU=42
     <Fact>
     Public Sub LoadedConfigurationIsSavedAndChangedWithEveryValueInPlace()
         Ui.Reset()
-        Dim f = Ui.StartS401()
+        Dim f = Ui.StartS401Offline()
         Ui.Run(Sub()
-                   f.btnAvanti.PerformClick()
-                   f.btnOffline.PerformClick()
-                   f.btnAvanti.PerformClick() ' the model page: S401
                    Assert.False(f.btnTestCfg.Enabled)
                    Assert.False(f.btnLoadS311A.Enabled)
                End Sub)

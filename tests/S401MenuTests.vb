@@ -44,12 +44,9 @@ Public Class S401MenuTests
             Ui.AnswerFileDialog(dir)
             Ui.Run(Sub() f.ToolStripMenuItem4.PerformClick())
             Assert.Equal(dir, clsINI.INI_LEGGI(globals.pathFileIni, "GENERAL", "WORKING DIR", ""))
-            f = Ui.StartS401()
+            f = Ui.StartS401Offline()
             Ui.AnswerFileDialog(Nothing)
             Ui.Run(Sub()
-                       f.btnAvanti.PerformClick()
-                       f.btnOffline.PerformClick()
-                       f.btnAvanti.PerformClick() ' the model page: S401
                        f.btnModCfg.PerformClick()
                        f.btnLoadFile.PerformClick()
                    End Sub)

@@ -169,4 +169,16 @@ Public Module Ui
                    End Function)
     End Function
 
+    ''' <summary>StartS401, then Next, Work offline, the model (0 S401, 1 S401 v2, 2 S401 v3) and Next: the configuration menu.</summary>
+    Public Function StartS401Offline(Optional model As Integer = 0) As WindowsApplication1.Procedura_guidata
+        Dim f = StartS401()
+        Run(Sub()
+                f.btnAvanti.PerformClick()
+                f.btnOffline.PerformClick()
+                f.cmbOffline.SelectedIndex = model
+                f.btnAvanti.PerformClick()
+            End Sub)
+        Return f
+    End Function
+
 End Module

@@ -39,15 +39,11 @@ Public Class WizardTests
         Return ToBusOfModel(0, modules)
     End Function
 
-    ''' <summary>Next, Work offline, the model (0 S401, 1 S401 v2, 2 S401 v3), Next, New configuration, Next: the bus page with these modules dropped.</summary>
+    ''' <summary>Offline with the model (Ui.StartS401Offline), New configuration, Next: the bus page with these modules dropped.</summary>
     Private Shared Function ToBusOfModel(model As Integer, ParamArray modules As Integer()) As Procedura_guidata
         Ui.Reset()
-        Dim f = Ui.StartS401()
+        Dim f = Ui.StartS401Offline(model)
         Ui.Run(Sub()
-                   f.btnAvanti.PerformClick()
-                   f.btnOffline.PerformClick()
-                   f.cmbOffline.SelectedIndex = model
-                   f.btnAvanti.PerformClick()
                    f.btnNuovaCfg.Select() ' as a mouse click does: the page that goes away holds the focus
                    f.btnNuovaCfg.PerformClick()
                    f.btnAvanti.PerformClick()
