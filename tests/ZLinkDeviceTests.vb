@@ -84,11 +84,11 @@ Public Class ZLinkDeviceTests
 
     <Fact>
     Public Sub TestPageShowsAndFollowsTheDevice()
-        ' 20 digital points at positions 0-19, 24 analog at 20-43; position p has marks p Mod 4
+        ' 20 digital points at positions 0-19, 50 analog at 20-69; position p has marks p Mod 4
         ' (bit 0 read failure, bit 1 write failure) in register 202 + p \ 8: positions 0-3 of a
         ' register in its high byte, 4-7 in its low byte, from the lowest bits up
-        Dim regs(7) As Integer
-        For p As Integer = 0 To 43
+        Dim regs(8) As Integer
+        For p As Integer = 0 To 69
             Dim bit As Integer = If(p Mod 8 < 4, 8 + 2 * (p Mod 8), 2 * (p Mod 8 - 4))
             regs(p \ 8) = regs(p \ 8) Or ((p Mod 4) << bit)
         Next
@@ -96,7 +96,7 @@ Public Class ZLinkDeviceTests
         Using dev = ZLinkUi.StandIn(84, String.Join(" ", args))
             Ui.Reset()
             Dim f = ZLinkUi.StartZLink()
-            ZLinkUi.LoadConfig(f, ZLinkUi.ConfigWith(20, 24))
+            ZLinkUi.LoadConfig(f, ZLinkUi.ConfigWith(20, 50))
             Ui.Run(Sub()
                        f.ButtonHome.PerformClick()
                        f.btnStartTest.PerformClick()
@@ -105,8 +105,8 @@ Public Class ZLinkDeviceTests
             WaitFor(Function() f.txtTestCntFailRead.Text = "3")
             Ui.Run(Sub()
                        Assert.Equal("5", f.txtTestCntFailWrite.Text)
-                       Assert.Equal(44, f.UcZLINKstatList1.Items.Count)
-                       For p As Integer = 0 To 43
+                       Assert.Equal(70, f.UcZLINKstatList1.Items.Count)
+                       For p As Integer = 0 To 69
                            Dim it = f.UcZLINKstatList1.Items(p)
                            Assert.Equal(If(p < 20, "Digital", "Analog"), it.SubItems(0).Text)
                            Assert.Equal(If((p Mod 4 And 1) <> 0, "FAIL", "OK") & If((p Mod 4 And 2) <> 0, "FAIL", "OK"), it.SubItems(3).Text & it.SubItems(4).Text)

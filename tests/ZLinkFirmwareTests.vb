@@ -103,6 +103,28 @@ Public Class ZLinkFirmwareTests
     End Sub
 
     <Fact>
+    Public Sub FailedStartOfTheUpdateLeavesThePageUsable()
+        ' an application that takes the restart command but has no bootloader, then no device at all
+        Using dev As New DeviceStandIn(73, baud:=9600, extraArgs:="--stopbits 2 --reg 0=23089 --reg 1=3")
+            Ui.Reset()
+            Dim f = ZLinkUi.StartZLink()
+            Search(f)
+            SelectFile(f, Sample())
+            For Each gone In {False, True}
+                If gone Then dev.Dispose()
+                Ui.Answer(True)
+                Ui.Run(Sub() f.btnSendUpdateFw.PerformClick())
+                Ui.Run(Sub()
+                           Assert.False(f.Timer5.Enabled OrElse f.Timer6.Enabled)
+                           Assert.True({f.ButtonHome, f.btnAvanti, f.btnIndietro, f.btnSelectFWUpdate, f.btnSendUpdateFw}.All(Function(b) b.Enabled))
+                       End Sub)
+            Next
+            Dim failed = {EasyZLINK1.My.Resources.UpdateWarn, EasyZLINK1.My.Resources.Errore}
+            Assert.Equal({EasyZLINK1.My.Resources.ConnessoaZ}.Concat(failed).Concat(failed), Ui.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnansweredRequestIsSentAgainThenGivenUp()
         Using dev = Z1(71, 3)
             Dim s As New SerialCommandProcessor(New HexImage) With {.PortName = dev.PortName}

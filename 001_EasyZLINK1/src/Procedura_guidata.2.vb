@@ -435,10 +435,10 @@ Partial Public Class Procedura_guidata
             Dim v() As Integer = {}
             pBarReading.Value = 5
             ReDim v(6)
-            ' The 10 registers read from address 200 are used like this: v(0) is the read-failure
+            ' The 11 registers read from address 200 are used like this: v(0) is the read-failure
             ' counter, v(1) is the write-failure counter, and v(2) onward are the per-point status
-            ' bits.
-            v = mRtu.Read_Holding_Registers(200, 10)
+            ' bits (positions 0-69: 20 digital and 50 analog).
+            v = mRtu.Read_Holding_Registers(200, 11)
             ' An empty array from the read is treated as a failed exchange.
             If v.Length = 0 Then
                 rcvModbusError(Nothing)

@@ -279,11 +279,13 @@ Partial Public Class Procedura_guidata
         ' 65535 would throw InvalidCastException.
         If IsNumeric(dlen) AndAlso dlen = 65535 Then
             'bootloader su ZLINK1
+            Timer5.Stop()
             serialCommProc.portClose()
 
             Return 0
         ElseIf dlen = "" Then
             'nessuna risposta dallo ZLINK1
+            Timer5.Stop()
             serialCommProc.portClose()
 
             Return (2)
@@ -354,6 +356,11 @@ Partial Public Class Procedura_guidata
             Else
                 If Not sendModbusToBL(False) Then
                     visualizzaMsg(My.Resources.Errore)
+                    ButtonHome.Enabled = True
+                    btnAvanti.Enabled = True
+                    btnIndietro.Enabled = True
+                    btnSelectFWUpdate.Enabled = True
+                    btnSendUpdateFw.Enabled = True
                     Exit Sub
                 End If
             End If
@@ -372,6 +379,13 @@ Partial Public Class Procedura_guidata
             If Not serialCommProc.CheckBL Then
                 visualizzaMsg(My.Resources.Errore)
                 serialCommProc.CloseSerialPort()
+                Timer6.Stop()
+                Timer5.Stop()
+                ButtonHome.Enabled = True
+                btnAvanti.Enabled = True
+                btnIndietro.Enabled = True
+                btnSelectFWUpdate.Enabled = True
+                btnSendUpdateFw.Enabled = True
 
                 Exit Sub
             End If
