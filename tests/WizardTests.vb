@@ -124,9 +124,13 @@ Public Class WizardTests
         Assert.Equal({R.ErroreBusVuoto}, Ui.Messages)
         Assert.True(Shows(f, f.UcS401cfgMasterBus1))
         Ui.Run(Sub()
+                   ' the menu opens at the right-click on ZC-IO8; the pointer is on another item when its entry is clicked
                    Dim item = f.listaModuli.items(1)
                    Cursor.Position = item.PointToScreen(New Point(10, item.Height \ 2 + 8))
+                   f.listaModuli.ContextMenuStrip1.Show(Cursor.Position)
+                   Cursor.Position = f.listaModuli.items(0).PointToScreen(New Point(10, 10))
                    f.listaModuli.AggiungiModuloToolStripMenuItem.PerformClick()
+                   f.listaModuli.ContextMenuStrip1.Close()
                    Drop(f, 0, atStart:=True)
                End Sub)
         Assert.Equal("Z-USER,ZC-IO8", Names(clsS401cfg.ListModuli, Function(m) m.Name))
@@ -169,9 +173,17 @@ Public Class WizardTests
         Click(f.btnAvanti, 3)
         Assert.Equal({R.ErroreNessunaLettura}, Ui.Messages)
         Assert.True(Shows(f, f.UcS401letture1))
-        Pick(f.UcS401RWBus1, 0, "USR-HREG", "USR-COIL")
+        Pick(f.UcS401RWBus1, 0, "USR-HREG", "USR-IREG", "USR-COIL")
+        ' the first row dropped on the third goes where the drop line is drawn, above the third
+        Ui.Run(Sub()
+                   Dim list = f.UcS401letture1
+                   Dim rows = list.Controls.OfType(Of ucS401lettureItem)().OrderBy(Function(c) c.Top).ToList()
+                   Dim p = list.PointToScreen(New Point(10, rows(2).Top + 5))
+                   Fire(list, "OnDragDrop", New DragEventArgs(New DataObject(rows(0)), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move))
+               End Sub)
+        Assert.Equal("USR-IREG,USR-HREG,USR-COIL", Names(clsS401cfg.ListLetture, Function(x) x.nome))
         Dim shown = Rows(Of ucS401lettureItem)(f.UcS401letture1)
-        Assert.Equal("USR-HREG,USR-COIL", Names(shown, Function(x) x.Lettura.nome))
+        Assert.Equal("USR-IREG,USR-HREG,USR-COIL", Names(shown, Function(x) x.Lettura.nome))
         Ui.OnDialog(Sub(d)
                         Dim e = DirectCast(d, frmS401lettura)
                         e.txtUnitMeas.Text = "bar"
@@ -184,13 +196,19 @@ Public Class WizardTests
         Assert.Equal(10.0F, l.scale)
         Click(f.btnLetturaElimina)
         Ui.Run(Sub() shown(1).ToolStripMenuItem1.PerformClick())
-        Assert.Equal("USR-HREG", Names(clsS401cfg.ListLetture, Function(x) x.nome))
-        Assert.Single(Rows(Of ucS401lettureItem)(f.UcS401letture1))
+        Assert.Equal("USR-IREG,USR-COIL", Names(clsS401cfg.ListLetture, Function(x) x.nome))
+        Assert.Equal(2, Rows(Of ucS401lettureItem)(f.UcS401letture1).Count)
         Assert.Equal({R.ErroreNessunaLettura, R.msgNoReadingSelected}, Ui.Messages)
     End Sub
 
     <Fact>
     Public Sub FunctionIsAddedEditedAndDeleted()
+        ' a catalogue entry with fewer than five numbers is left out of the function list
+        Dim catalogue = Path.GetTempFileName()
+        File.WriteAllText(catalogue, "[FUNCTIONS LIST-en]" & vbLf & "HALF=1,0" & vbLf)
+        Dim names = clsFunzioneIniList.ItemNames
+        Assert.True(clsFunzioneIniList.Load(catalogue))
+        Assert.Equal(names, clsFunzioneIniList.ItemNames)
         Dim f = ToReadings(0)
         Ui.Answer(True)
         Click(f.btnAvanti)
@@ -221,13 +239,18 @@ Public Class WizardTests
         Pick(f.UcS401RWBus2, 1, "DO1")
         Dim w = clsS401cfg.ListScritture.Single()
         Assert.Equal(R.scritturaLettura & "USR-COIL", w.nomeFL)
+        ' the row set to a custom register, then the function and DO1 chosen in the dialog
+        Dim row = Rows(Of ucS401ScrittureItem)(f.UcS401scritture1).Single()
+        Ui.Run(Sub() row.cmbRegistro.SelectedIndex = 0)
+        Assert.Equal("", w.nomeRegistro)
         Ui.OnDialog(Sub(d)
                         Dim e = DirectCast(d, frmS401scrittura)
                         e.cmbFL.SelectedItem = R.scritturaFunzione & "F"
                         e.chkTriggerEnable.Checked = True
+                        e.cmbRegistro.SelectedItem = "DO1"
                         e.btnOK.PerformClick()
                     End Sub)
-        Click(Rows(Of ucS401ScrittureItem)(f.UcS401scritture1).Single().btnAdv)
+        Click(row.btnAdv)
         Assert.Equal(R.scritturaFunzione & "F", w.nomeFL)
         Assert.Equal("ZC-IO8 ADDR = 2 DO1", w.nomeModulo & " " & w.nomeRegistro)
         Assert.True(w.triggerEnable)
@@ -328,6 +351,29 @@ Public Class WizardTests
         Assert.Contains("MODEL=1", File.ReadAllLines(p))
     End Sub
 
+    ''' <summary>A module whose catalogue file stops loading early (its last baud rate without a code) still shows on the buses.</summary>
+    <Fact>
+    Public Sub ModuleWithABrokenCatalogueFileStaysOnTheBuses()
+        If Not clsModuleIniList.Exists("Z-BROKEN") Then
+            ' the catalogue gets it as the start loads it (it stays, module 4, for the tests after this)
+            Dim broken = Path.GetTempFileName()
+            File.WriteAllText(broken, "[MODULE CFG]" & vbLf & "BAUD RATES=9600,3,19200" & vbLf)
+            Dim catalogue = Path.GetTempFileName()
+            File.WriteAllText(catalogue, "[MODULES LIST]" & vbLf & "Z-BROKEN=" & broken & vbLf & "END=" & vbLf)
+            Dim ini = globals.pathFileIni
+            Ui.Run(Sub()
+                       globals.pathFileIni = catalogue
+                       clsModuleIniList.Load(catalogue)
+                       globals.pathFileIni = ini
+                   End Sub)
+        End If
+        Dim f = ToBus(0, 4)
+        Assert.Equal("Z-USER,Z-BROKEN", Names(clsS401cfg.ListModuli, Function(m) m.Name))
+        Assert.Equal(2, Rows(Of ucS401cfgMasterBusItem)(f.UcS401cfgMasterBus1).Count)
+        Click(f.btnAvanti, 2)
+        Assert.Equal(2, Rows(Of ucS401RWBusItem)(f.UcS401RWBus1).Count)
+    End Sub
+
     ''' <summary>A master baud that ZC-IO8 lacks marks it not available and takes it off the bus.</summary>
     <Fact>
     Public Sub MasterBaudThatAModuleLacks()
@@ -344,17 +390,38 @@ Public Class WizardTests
         Assert.Single(clsS401cfg.ListModuli)
     End Sub
 
-    ''' <summary>With 20 readings a click on a bus module refuses with its message and opens no dialog.</summary>
+    ''' <summary>
+    ''' The readings dialog counts each box as it is checked: OK goes off past 20 readings, with its
+    ''' message, and on again below. With 20 a click on a bus module refuses with the message and opens no dialog.
+    ''' </summary>
     <Fact>
     Public Sub ReadingListIsFullAtTwenty()
-        Dim f = ToBus(0, 0, 0, 0, 0)
+        Dim f = ToBus(0, 0, 0, 0, 0, 1)
         Click(f.btnAvanti, 2)
-        For i = 0 To 4
+        For i = 0 To 3
             Pick(f.UcS401RWBus1, i, "USR-HREG", "USR-IREG", "USR-COIL", "USR-IN")
         Next
+        Pick(f.UcS401RWBus1, 5, "DI1")
+        Dim okAfterEachBox As New List(Of Boolean)
+        Ui.OnDialog(Sub(d)
+                        Dim s = DirectCast(d, frmSetLettureScritture)
+                        ' after this handler, so that the limit's message is answered too
+                        s.BeginInvoke(New MethodInvoker(
+                            Sub()
+                                For Each box In {0, 1, 2, 3}
+                                    s.CheckedListBox1.SetItemChecked(box, True)
+                                    okAfterEachBox.Add(s.btnOk.Enabled)
+                                Next
+                                s.CheckedListBox1.SetItemChecked(3, False)
+                                okAfterEachBox.Add(s.btnOk.Enabled)
+                                s.btnOk.PerformClick()
+                            End Sub))
+                    End Sub)
+        Ui.Run(Sub() Fire(f.UcS401RWBus1.Controls(4), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+        Assert.Equal({True, True, True, False, True}, okAfterEachBox)
         Assert.Equal(20, clsS401cfg.ListLetture.Count)
         Ui.Run(Sub() Fire(f.UcS401RWBus1.Controls(0), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
-        Assert.Equal({R.raggiunteMaxLetture}, Ui.Messages)
+        Assert.Equal({R.raggiunteMaxLetture, R.raggiunteMaxLetture}, Ui.Messages)
         Assert.Equal(20, clsS401cfg.ListLetture.Count)
     End Sub
 

@@ -79,14 +79,17 @@ Partial Public Class Procedura_guidata
     Public Function visualizzaConfermaMsg(ByVal s As String) As Boolean
         Dim mff = New frmVisualizzaMessaggio(EnumMessageMode.MsgQuestion, s, Me.Location, Me.Size)
         If mff.ShowDialog() = DialogResult.OK Then
+            mff.Dispose()
             Return True
         End If
+        mff.Dispose()
         Return False
     End Function
 
     Public Sub visualizzaMsg(ByVal s As String)
         Dim mff = New frmVisualizzaMessaggio(EnumMessageMode.MsgInformation, s, Me.Location, Me.Size)
         mff.ShowDialog()
+        mff.Dispose()
     End Sub
 
     Public Sub visualizzaMsgErrore(ByVal s As String, ByVal ex As Exception)

@@ -7,15 +7,15 @@ Public Class DratefenTrackBar
 
     Public Sub New()
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint, True)
-        ' Needed for OnNotifyMessage below to be called; messages with code &H14 never reach the
-        ' base handler.
+        ' Messages with code &H14 (WM_ERASEBKGND) never reach the base handler: WndProc below drops
+        ' them.
         Me.SetStyle(ControlStyles.EnableNotifyMessage, True)
 
     End Sub
 
-    Protected Overrides Sub OnNotifyMessage(ByVal m As System.Windows.Forms.Message)
+    Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         If m.Msg <> &H14 Then
-            MyBase.OnNotifyMessage(m)
+            MyBase.WndProc(m)
         End If
     End Sub
 

@@ -11,14 +11,17 @@ Partial Public Class Procedura_guidata
         Dim mff = New frmVisualizzaMessaggio(EnumMessageMode.MsgQuestion, s, Me.Location, Me.Size)
         ' Returns True only when the user closes the dialog with OK.
         If mff.ShowDialog() = DialogResult.OK Then
+            mff.Dispose()
             Return True
         End If
+        mff.Dispose()
         Return False
     End Function
 
     Public Sub visualizzaMsg(ByVal s As String)
         Dim mff = New frmVisualizzaMessaggio(EnumMessageMode.MsgInformation, s, Me.Location, Me.Size)
         mff.ShowDialog()
+        mff.Dispose()
     End Sub
 
     Public Sub visualizzaMsgErrore(ByVal s As String, ByVal ex As Exception)

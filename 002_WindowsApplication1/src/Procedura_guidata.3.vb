@@ -427,7 +427,10 @@ Partial Public Class Procedura_guidata
             Dim pwd As String = String.Format("{0:0000}", numPassword.Value)
             rep(0) = Asc(pwd(0)) * 256 + Asc(pwd(1))
             rep(1) = Asc(pwd(2)) * 256 + Asc(pwd(3))
-            mRtu.Write_Multiple_Register(7, 2, rep)
+            If mRtu.Write_Multiple_Register(7, 2, rep).Length = 0 Then
+                sendModbusError(Nothing, sh)
+                Return False
+            End If
 
             pBar1.Value = 10
 

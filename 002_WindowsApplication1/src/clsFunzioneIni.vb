@@ -174,7 +174,7 @@ Public Class clsFunzioneIniList
     ''' <summary>
     ''' The function list is read from the section for the language set under GENERAL, with "en" as
     ''' the default. Items are appended without clearing the list, so a second Load adds duplicates.
-    ''' An entry that fails to parse is added as Nothing.
+    ''' An entry that fails to parse is left out.
     ''' </summary>
     Public Shared Function Load(ByVal path As String) As Boolean
         Try
@@ -182,7 +182,8 @@ Public Class clsFunzioneIniList
 
             Dim lista() As String = clsINI.INI_LEGGI(path, "FUNCTIONS LIST-" & culture)
             For i As Integer = 0 To lista.Length - 1
-                _items.Add(clsFunzioneIni.Initialize(path, lista(i), culture))
+                Dim item As clsFunzioneIni = clsFunzioneIni.Initialize(path, lista(i), culture)
+                If item IsNot Nothing Then _items.Add(item)
             Next
 
             Return True

@@ -135,8 +135,8 @@ Public Class clsModuleIni
     End Sub
     ''' <summary>
     ''' Builds the entry for a key of the "MODULES LIST" section. Any exception is swallowed and
-    ''' the object is returned with whatever was loaded up to that point. Name is always set
-    ''' because it is assigned first, so the module is still found by name.
+    ''' the object is returned with whatever was loaded up to that point, and its pictures. Name is
+    ''' always set because it is assigned first, so the module is still found by name.
     ''' </summary>
     Public Shared Function Initialize(name As String) As clsModuleIni
         Dim retVal As New clsModuleIni
@@ -215,7 +215,10 @@ Public Class clsModuleIni
                 retVal._listRegisterWrite.Add(newReg)
             Next
         Catch ex As Exception
-
+            ' Loading stopped before the pictures: they fall back as for a missing image file, so
+            ' the module still shows in the lists and on the buses.
+            If retVal._imageSmall Is Nothing Then retVal._imageSmall = My.Resources.annulla_trasp
+            If retVal._imageNormal Is Nothing Then retVal._imageNormal = My.Resources.annulla_trasp
         End Try
 
         Return retVal

@@ -312,8 +312,9 @@ Public Class clsLettura
                     Array.Copy(Float2IntArray(scale), 0, register, 4, 2)
                 Else
                     ' Without the float flag the scale is rounded by CInt (half to even, so 2.5
-                    ' gives 2) and split into words. For example, 100000 gives 1 and 34464.
-                    register(4) = CInt(scale) \ 65536
+                    ' gives 2) and split into two's complement words. For example, 100000 gives 1
+                    ' and 34464, -1 gives 65535 and 65535.
+                    register(4) = (CInt(scale) >> 16) And 65535
                     register(5) = CInt(scale) And 65535
                 End If
                 If tipoOffsetIsFloat Then
@@ -406,8 +407,8 @@ Public Class clsLettura
                     Array.Copy(register, 4, valoreScale, 0, 2)
                     lettura.scale = IntArray2Float(valoreScale)
                 Else
-                    ' 1 * 65536 + 34464 gives back 100000.
-                    lettura.scale = register(4) * 65536 + register(5)
+                    ' 1 * 65536 + 34464 gives back 100000; a whole-number scale is signed 32 bit.
+                    lettura.scale = BitConverter.ToInt32(BitConverter.GetBytes(CLng(register(4)) * 65536 + register(5)), 0)
                 End If
                 If (flags And 64) <> 0 Then
                     Dim valoreOffset(1) As Integer

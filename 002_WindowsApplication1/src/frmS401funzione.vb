@@ -30,8 +30,10 @@ Public Class frmS401funzione
             If frm.ShowDialog() = DialogResult.OK Then
                 frm.viewToCls()
                 funzione.Clone(frm._funzioneTmp)
+                frm.Dispose()
                 Return True
             End If
+            frm.Dispose()
             Return False
         Catch ex As Exception
             Return False
@@ -136,6 +138,8 @@ Public Class frmS401funzione
                     If _funzioneTmp.IsBoolean = lastTipo Then Exit Sub
                     Me.Controls.Remove(ucScala)
                     Me.Controls.Remove(ucSoglie)
+                    ucScala.Dispose()
+                    ucSoglie?.Dispose()
                 End If
                 ' On/off results get only the scaling panel. The threshold panel is added for
                 ' numeric results only.

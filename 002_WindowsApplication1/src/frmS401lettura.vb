@@ -33,6 +33,7 @@ Public Class frmS401lettura
         If fun.ShowDialog() = DialogResult.OK Then
             lettura.Clone(fun._letturaTmp)
         End If
+        fun.Dispose()
         Return True
     End Function
 

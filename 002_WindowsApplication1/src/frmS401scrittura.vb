@@ -41,7 +41,9 @@ Public Class frmS401scrittura
 
         If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
             scrittura.Clone(dlg._scrittura)
+            Initialize = True
         End If
+        dlg.Dispose()
     End Function
 
     Private Sub clsToView()

@@ -129,21 +129,26 @@ Public Class frmSetLettureScritture
                     Next
 
             End Select
+            fsl.Dispose()
             Return True
         End If
+        fsl.Dispose()
         Return False
     End Function
 
     ''' <summary>
     ''' The caps apply to the whole configuration, not just this module: at most 20 readings and 10
-    ''' writings.
+    ''' writings. ItemCheck comes before the box changes, so its new state is counted from e; the
+    ''' boxes Initialize checks before the dialog shows are not counted here.
     ''' </summary>
-    Private Sub CheckedListBox1_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedListBox1.SelectedValueChanged
+    Private Sub CheckedListBox1_ItemCheck(ByVal sender As System.Object, ByVal e As ItemCheckEventArgs) Handles CheckedListBox1.ItemCheck
+        If Not Visible Then Exit Sub
+        Dim checkedCount As Integer = CheckedListBox1.CheckedItems.Count + e.NewValue - e.CurrentValue
         If Me._settingType = EnumSettingType.Reading Then
             ' Boxes checked at load are already in the global list, so they are subtracted.
             ' Example: 18 readings, 3 of them checked here at load, user checks 3 more: 18 + 6 - 3
             ' = 21, OK disabled.
-            Dim us = clsS401cfg.ListLetture.Count + CheckedListBox1.CheckedItems.Count - _initialSelectedItems
+            Dim us = clsS401cfg.ListLetture.Count + checkedCount - _initialSelectedItems
             If us > 20 Then
                 Procedura_guidata.visualizzaMsgErrore(My.Resources.raggiunteMaxLetture, Nothing)
                 btnOk.Enabled = False
@@ -151,7 +156,7 @@ Public Class frmSetLettureScritture
                 btnOk.Enabled = True
             End If
         Else
-            Dim us = clsS401cfg.ListScritture.Count + CheckedListBox1.CheckedItems.Count - _initialSelectedItems
+            Dim us = clsS401cfg.ListScritture.Count + checkedCount - _initialSelectedItems
             If us > 10 Then
                 Procedura_guidata.visualizzaMsgErrore(My.Resources.raggiunteMaxScritture, Nothing)
                 btnOk.Enabled = False

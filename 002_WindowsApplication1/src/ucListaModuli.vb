@@ -74,11 +74,18 @@ Public Class ucListaModuli
     Public Event aggiungiModulo(ByVal modulo As Integer)
     Public Event ItemDragComplete(ByVal sender As Object, ByVal e As System.EventArgs)
 
-    Private Sub AggiungiModuloToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AggiungiModuloToolStripMenuItem.Click
+    ''' <summary>
+    ''' The item is taken where the menu opens, at the right-click, not where its entry is clicked.
+    ''' </summary>
+    Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         Dim pos As Point = PointToClient(Control.MousePosition)
         ' Subtracting AutoScrollPosition.Y turns client y into content y; scrolled 100 with y 30
         ' gives 130, then minus 8.
-        RaiseEvent aggiungiModulo(getPosition2(pos.Y - AutoScrollPosition.Y - 8))
+        menuPos = getPosition2(pos.Y - AutoScrollPosition.Y - 8)
+    End Sub
+
+    Private Sub AggiungiModuloToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AggiungiModuloToolStripMenuItem.Click
+        RaiseEvent aggiungiModulo(menuPos)
     End Sub
 
     Private Sub ucListaModuli_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown

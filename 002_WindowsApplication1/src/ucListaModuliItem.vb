@@ -42,6 +42,7 @@ Public Class ucListaModuliItem
             listaModuliItem.ImageList1.Images.Add(moduleIni.ImageNormal)
             Return listaModuliItem
         Catch ex As Exception
+            listaModuliItem.Dispose()
             Return Nothing
         End Try
     End Function

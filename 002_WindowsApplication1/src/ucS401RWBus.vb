@@ -45,6 +45,9 @@ Public Class ucS401RWBus
         _busMode = busMode
         ' Removes the previous pictures, so calling Initialize again rebuilds the row rather than
         ' appending to it.
+        For Each item As Control In Controls.OfType(Of ucS401RWBusItem)().ToArray()
+            item.Dispose()
+        Next
         Controls.Clear()
         'carica i moduli nel bus
         For Each modulo As clsModule In clsS401cfg.ListModuli

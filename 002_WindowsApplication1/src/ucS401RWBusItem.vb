@@ -71,7 +71,9 @@ Public Class ucS401RWBusItem
             ' Inset by 1 and shrunk by 3 so the 3-pixel pen stays inside; a 48x145 item gets a
             ' 45x142 frame at (1,1).
             Dim Area As New Rectangle(1, 1, Me.Width - 3, Me.Height - 3)
-            e.Graphics.DrawRectangle(New Pen(Color.Red, 3), Area)
+            Using p As New Pen(Color.Red, 3)
+                e.Graphics.DrawRectangle(p, Area)
+            End Using
         End If
     End Sub
 

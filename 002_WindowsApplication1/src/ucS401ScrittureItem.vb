@@ -40,10 +40,10 @@ Public Class ucS401ScrittureItem
 
         lblNum.ForeColor = Color.White
     End Sub
-    Protected Overrides Sub OnNotifyMessage(m As System.Windows.Forms.Message)
+    Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         '  Filter out the WM_ERASEBKGND message
         If m.Msg <> &H14 Then
-            MyBase.OnNotifyMessage(m)
+            MyBase.WndProc(m)
         End If
     End Sub
     ''' <summary>
@@ -118,8 +118,11 @@ Public Class ucS401ScrittureItem
 
     Private Sub btnAdv_Click(sender As Object, e As EventArgs) Handles btnAdv.Click
         frmS401scrittura.Initialize(_scrittura)
-        ' The dialog may change _scrittura, so the view is reloaded afterwards.
+        ' The dialog may change _scrittura, so the view is reloaded afterwards, with _ok cleared so
+        ' that the combos' change handlers do not read the old view back into it.
+        _ok = False
         clsToView()
+        _ok = True
     End Sub
     Public Function getParamToSave() As String
         getParamToSave = _scrittura.encode

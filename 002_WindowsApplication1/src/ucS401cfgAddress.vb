@@ -94,6 +94,7 @@ Public Class ucS401cfgAddress
     Private Sub ClearModuli()
         For Each modulo As ucS401cfgAddressItem In _items
             Controls.Remove(modulo)
+            modulo.Dispose()
         Next
         _items.Clear()
     End Sub

@@ -230,6 +230,7 @@ Public Class ucS401cfgAddressItem
         Dim frmInfo As New frmConfigModulofInfo
         frmInfo.setText(messaggio)
         frmInfo.ShowDialog()
+        frmInfo.Dispose()
 
     End Sub
     Private Sub ResetDaConfigurareToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetDaConfigurareToolStripMenuItem.Click
@@ -347,6 +348,7 @@ Public Class ucS401cfgAddressItem
             While Not proc.HasExited
                 Threading.Thread.Sleep(400)
             End While
+            proc.Dispose()
 
             ' True only means the tool started and exited. Its exit code is not checked.
             Return True

@@ -40,6 +40,7 @@ Public Class ucS401cfgMasterBus
         For Each modulo As ucS401cfgMasterBusItem In _items
             Me.Controls.Remove(modulo)
             RemoveHandler modulo.Delete, AddressOf DeleteEventHandler
+            modulo.Dispose()
         Next
         _items.Clear()
     End Sub
@@ -119,6 +120,9 @@ Public Class ucS401cfgMasterBus
                 If (_items.Count < 2) Then Exit Sub 'non c'è bisogno di spostare un elemento se è solo uno
                 Dim controlloOrigine As ucS401cfgMasterBusItem = CType(e.Data.GetData(GetType(ucS401cfgMasterBusItem)), ucS401cfgMasterBusItem)
                 Dim pos As Integer = getPosition(Me.PointToClient(New Point(e.X, e.Y)).X)
+                ' Right of the dragged module the marker is drawn before the target module, so the
+                ' module goes just before it.
+                If pos > _items.IndexOf(controlloOrigine) Then pos -= 1
                 ' Dropping past the last module moves the dragged one to the end.
                 If (pos = _items.Count) Then pos = _items.Count - 1
                 'Si sposta l'elemento all'interno ristrutturando tutto il bus

@@ -151,6 +151,9 @@ Public Class ucS401funzioni
             _item.EndDrag()
             If _items.Count < 2 Then Exit Sub
             Dim position As Integer = getPosition(Me.PointToClient(New Point(e.X, e.Y)).Y)
+            ' Below the dragged row the drop line is drawn above the target row, so the row goes just
+            ' before it.
+            If position > _items.IndexOf(_item) Then position -= 1
             ' Dropping below the last row means moving the row to the end.
             If position = _items.Count Then position = _items.Count - 1
             Dim index As Integer = _items.IndexOf(_item)
@@ -206,7 +209,7 @@ Public Class ucS401funzioni
         Me.Refresh()
     End Sub
 
-    Private Sub ContextMenuStrip1_Opening(sender As Object, e As CancelEventArgs)
+    Private Sub ContextMenuStrip1_Opening(sender As Object, e As CancelEventArgs) Handles ContextMenuStrip1.Opening
         EliminaFunzioniToolStripMenuItem.Enabled = clsS401cfg.ListFunzioni.Count > 0
     End Sub
 

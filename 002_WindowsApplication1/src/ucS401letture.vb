@@ -101,6 +101,7 @@ Public Class ucS401letture
                 Me.Controls.Remove(v)
                 RemoveHandler v.DeleteEvent, AddressOf DeleteEventHandler
                 _items.Remove(v)
+                v.Dispose()
             Next
         End If
         refreshView()
@@ -127,6 +128,9 @@ Public Class ucS401letture
             _item.EndDrag()
             If _items.Count < 2 Then Exit Sub
             Dim position As Integer = getPosition(Me.PointToClient(New Point(e.X, e.Y)).Y)
+            ' Below the dragged row the drop line is drawn above the target row, so the row goes just
+            ' before it.
+            If position > _items.IndexOf(_item) Then position -= 1
             ' Dropping below the last row means moving the row to the end.
             If position = _items.Count Then position = _items.Count - 1
             Dim index As Integer = _items.IndexOf(_item)
@@ -197,6 +201,7 @@ Public Class ucS401letture
         For Each i As ucS401lettureItem In _items
             Me.Controls.Remove(i)
             RemoveHandler i.DeleteEvent, AddressOf DeleteEventHandler
+            i.Dispose()
         Next
         _items.Clear()
     End Sub

@@ -70,6 +70,7 @@ Public Class ucS401scritture
         For Each item In _items
             Me.Controls.Remove(item)
             RemoveHandler item.DeleteEvent, AddressOf DeleteEventHandler
+            item.Dispose()
         Next
         _items.Clear()
     End Sub
@@ -140,6 +141,7 @@ Public Class ucS401scritture
 
                 RemoveHandler item2.DeleteEvent, AddressOf DeleteEventHandler
                 _items.Remove(item2)
+                item2.Dispose()
             Next
         End If
 
@@ -156,6 +158,9 @@ Public Class ucS401scritture
             If _items.Count < 2 Then Exit Sub
 
             Dim newIndex As Integer = getPosition(Me.PointToClient(New Point(e.X, e.Y)).Y)
+            ' Below the dragged row the drop line is drawn above the target row, so the row goes just
+            ' before it.
+            If newIndex > _items.IndexOf(c) Then newIndex -= 1
             ' getPosition returns Count for a drop below the last item, which moves the item to
             ' the last place.
             If newIndex = _items.Count Then newIndex = _items.Count - 1
