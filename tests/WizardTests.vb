@@ -175,11 +175,10 @@ Public Class WizardTests
         Assert.True(Shows(f, f.UcS401letture1))
         Pick(f.UcS401RWBus1, 0, "USR-HREG", "USR-IREG", "USR-COIL")
         ' the first row dropped on the third goes where the drop line is drawn, above the third
+        Dim before = Rows(Of ucS401lettureItem)(f.UcS401letture1)
         Ui.Run(Sub()
-                   Dim list = f.UcS401letture1
-                   Dim rows = list.Controls.OfType(Of ucS401lettureItem)().OrderBy(Function(c) c.Top).ToList()
-                   Dim p = list.PointToScreen(New Point(10, rows(2).Top + 5))
-                   Fire(list, "OnDragDrop", New DragEventArgs(New DataObject(rows(0)), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move))
+                   Dim p = f.UcS401letture1.PointToScreen(New Point(10, before(2).Top + 5))
+                   Fire(f.UcS401letture1, "OnDragDrop", New DragEventArgs(New DataObject(before(0)), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move))
                End Sub)
         Assert.Equal("USR-IREG,USR-HREG,USR-COIL", Names(clsS401cfg.ListLetture, Function(x) x.nome))
         Dim shown = Rows(Of ucS401lettureItem)(f.UcS401letture1)
