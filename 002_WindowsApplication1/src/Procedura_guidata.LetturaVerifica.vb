@@ -1,9 +1,6 @@
 Imports System.ComponentModel
 Imports WindowsApplication1.clsS401cfg
-Imports WindowsApplication1.ctrCfgObjects
 Imports WindowsApplication1.clsModuleIni
-
-Imports clsFunzioni
 
 Partial Public Class Procedura_guidata
     Inherits System.Windows.Forms.Form
@@ -283,7 +280,6 @@ Partial Public Class Procedura_guidata
         End Try
     End Function
     Private Sub cmbTotUnit_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbTotUnit.SelectedIndexChanged
-        Dim value As Integer = cmbTotUnit.SelectedIndex
     End Sub
 
     Private Sub cmbScaleUnit_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
@@ -850,7 +846,6 @@ Partial Public Class Procedura_guidata
             End If
 
             reply = mRtu.Read_Holding_Registers(7, 1)
-            Dim decFlow As Object = (reply(0) And 3840) \ 256  'visPrec
             Dim decscale As Object = reply(0) And 15
 
             'lettura valori da inviare

@@ -3,8 +3,6 @@ Imports System.Globalization
 Imports System.IO
 Imports System.Xml
 
-Imports Controlli
-
 
 Partial Public Class Procedura_guidata
     Inherits System.Windows.Forms.Form

@@ -671,9 +671,6 @@ Partial Public Class Procedura_guidata
 
     Private Function exampleDP(ByVal v As Integer) As String
         Dim m As Integer = v
-        If Not (currentModel = EnumS401models.v2) Then
-            Dim c As Integer = ncifre
-        End If
 
         Dim k As Double
         ' k is never assigned, so the result is zero with m decimals. m = 2 gives "0.00", and m ≤
@@ -694,9 +691,6 @@ Partial Public Class Procedura_guidata
 
     Private Function exampleDP_HI_E(ByVal v As Integer) As String
         Dim m As Integer = v
-        If Not (currentModel = EnumS401models.v2) Then
-            Dim c As Integer = ncifre
-        End If
 
         Dim k As Double
         Dim s As String = "{0:0"

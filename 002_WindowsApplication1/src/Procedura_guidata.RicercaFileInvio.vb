@@ -1,4 +1,3 @@
-Imports Controlli
 Imports System.IO
 
 Partial Public Class Procedura_guidata

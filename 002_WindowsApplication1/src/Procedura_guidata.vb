@@ -1,5 +1,3 @@
-Imports Controlli
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class Procedura_guidata
     Inherits System.Windows.Forms.Form

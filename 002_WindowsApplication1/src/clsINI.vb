@@ -238,7 +238,6 @@ Public Class clsINI
         Return INIRead(pstrFile, pstrSezione, pstrChiave, pstrDefault)
     End Function
     Public Shared Function INI_LEGGI(pstrFile As String, pstrSezione As String) As String()
-        Dim keys() As String = {}
         Return INIRead(pstrFile, pstrSezione)
     End Function
 

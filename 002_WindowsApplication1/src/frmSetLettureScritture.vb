@@ -33,8 +33,6 @@ Public Class frmSetLettureScritture
         Dim selectedItemsReadOnLoad As New List(Of clsLettura)
         Dim selectedItemsWriteOnLoad As New List(Of clsScrittura)
 
-        Dim [let] As clsLettura
-        Dim scr As clsScrittura
         Select Case settingType
             Case EnumSettingType.Reading
                 fsl.Text = My.Resources.txtSelezLetture

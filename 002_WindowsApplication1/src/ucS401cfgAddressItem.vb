@@ -340,7 +340,6 @@ Public Class ucS401cfgAddressItem
             Dim tmpPathApp As String = System.IO.Path.Combine(pathEasy, nameExe)
             Dim tmpParam As String = ""
 
-            Dim procStart As New ProcessStartInfo
             Dim proc As New Process
             proc = Process.Start(New ProcessStartInfo(tmpPathApp, tmpParam))
             ' This blocks the UI thread until the tool exits, polling every 400 ms. The form does
