@@ -642,7 +642,7 @@ Partial Public Class Procedura_guidata
         showHelp()
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub ToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem4.Click
         wkdir = INI_LEGGI(pathFileIni, "GENERAL", "WORKING DIR", "")
         Dim scegliCartella As New FolderBrowserDialog
         scegliCartella.Description = My.Resources.WorkDir
@@ -666,15 +666,15 @@ Partial Public Class Procedura_guidata
     End Sub
 
     Private Sub cmbAllarmeOn1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAllarmeOn1.SelectedIndexChanged
-        setStato10()
+        SetStatoConfigAllarme1()
     End Sub
 
     Private Sub cmbAllarme2on_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAllarme2on.SelectedIndexChanged
-        setStato11()
+        SetStatoConfigAllarme2()
     End Sub
 
     Private Sub cmbUscitaOn_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbUscitaOn.SelectedIndexChanged
-        setStato12()
+        SetStatoConfigUscita()
     End Sub
 
     Private Sub numLO_T_ValueChanged(sender As Object, e As EventArgs) Handles numLO_T.ValueChanged
@@ -707,14 +707,14 @@ Partial Public Class Procedura_guidata
             resetT()
             Exit Sub
         End If
-        Dim tmin As Double = numHI_T.Value
-        Dim tmax As Double = numLO_T.Value
-        If tmin <= tmax Then
+        Dim tmax As Double = numHI_T.Value
+        Dim tmin As Double = numLO_T.Value
+        If tmax <= tmin Then
             resetT()
             Exit Sub
         End If
-        Dim m = (imax - imin) / (tmin - tmax)
-        Dim q = imax - (m * tmin)
+        Dim m = (imax - imin) / (tmax - tmin)
+        Dim q = imax - (m * tmax)
         Dim lo_t_test As Double = (numUscitaMax.Minimum - q) / m
         Dim hi_t_test As Double = (numUscitaMax.Maximum - q) / m
 
@@ -873,7 +873,7 @@ Partial Public Class Procedura_guidata
     Private Sub cmbTempGuasto_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbTempGuasto.SelectedIndexChanged
     End Sub
 
-    Private Sub cmbPasswordOn_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbVisNumMisure.SelectedIndexChanged
+    Private Sub cmbVisNumMisure_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbVisNumMisure.SelectedIndexChanged
     End Sub
 
     Private Sub cmbAllarme1Action_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAllarme1Action.SelectedIndexChanged

@@ -34,7 +34,7 @@ Partial Public Class Procedura_guidata
         showHelp()
     End Sub
 
-    Private Sub numTotValint_ValueChanged(sender As Object, e As EventArgs) Handles numTotDivisore.ValueChanged
+    Private Sub numTotDivisore_ValueChanged(sender As Object, e As EventArgs) Handles numTotDivisore.ValueChanged
 
     End Sub
 
@@ -47,7 +47,7 @@ Partial Public Class Procedura_guidata
         updateTempRis()
     End Sub
 
-    Private Sub Button1_Click_3(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Offline mode needs ricercaOffline to succeed before anything is sent. Online mode sends
         ' straight away.
         If isOffline = True AndAlso ricercaOffline() = False Then
@@ -61,12 +61,13 @@ Partial Public Class Procedura_guidata
         Button1.Enabled = False
         pBarMult.Value = 0
         pBarMult.Visible = True
-        ' sendModbus returns True on error, so the next page opens only when it returns False.
-        Dim errore As Boolean = sendModbus(pBarMult, True)
+        ' sendModbus returns True when the configuration was sent, so the manual search page opens
+        ' only when the send fails.
+        Dim inviato As Boolean = sendModbus(pBarMult, True)
         Button1.Enabled = True
         pBarMult.Value = 0
         pBarMult.Visible = False
-        If Not errore Then
+        If Not inviato Then
             stato = EnumStato.RicercaManuale
             nuovaTab()
             btnIndietro.Enabled = True
@@ -83,11 +84,11 @@ Partial Public Class Procedura_guidata
 
 
     Private Sub cmbFunz_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbFunz.SelectedIndexChanged
-        setStato8()
+        SetStatoConfigFunzionamento()
     End Sub
 
 
-    Private Sub setStato8()
+    Private Sub SetStatoConfigFunzionamento()
         ' An autoscroll value of 0 is the only way "off" is stored. The on/off combo is derived
         ' from it.
         If numVisAutoscroll.Value = 0 Then

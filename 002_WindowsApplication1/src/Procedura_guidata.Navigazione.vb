@@ -140,7 +140,7 @@ Partial Public Class Procedura_guidata
 
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs)
     End Sub
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Btn_InviaCfg.Click
+    Private Sub Btn_InviaCfg_Click(sender As Object, e As EventArgs) Handles Btn_InviaCfg.Click
         ' In offline mode a device must be found first. If the automatic check fails, the manual
         ' search page opens instead of sending.
         If (isOffline AndAlso Not (ricercaOffline())) Then
@@ -368,17 +368,17 @@ Partial Public Class Procedura_guidata
                     stato = EnumStato.ConfigTotalizzatore
                 Else
                     stato = EnumStato.ConfigAllarme1
-                    setStato10()
+                    SetStatoConfigAllarme1()
                 End If
             Case EnumStato.ConfigTotalizzatore
                 stato = EnumStato.ConfigAllarme1
-                setStato10()
+                SetStatoConfigAllarme1()
             Case EnumStato.ConfigAllarme1
                 stato = EnumStato.ConfigAllarme2
-                setStato11()
+                SetStatoConfigAllarme2()
             Case EnumStato.ConfigAllarme2
                 stato = EnumStato.ConfigUscita
-                setStato12()
+                SetStatoConfigUscita()
             Case EnumStato.ConfigUscita
                 stato = EnumStato.ConfigProtocolloModbusSlave
             Case EnumStato.ConfigProtocolloModbusSlave
@@ -492,7 +492,7 @@ Partial Public Class Procedura_guidata
                 End If
             Case EnumStato.ConfigTotalizzatore
                 stato = EnumStato.ConfigFunzionamento
-                setStato8()
+                SetStatoConfigFunzionamento()
             Case EnumStato.ConfigAllarme2
                 stato = EnumStato.ConfigAllarme1
             Case EnumStato.ConfigUscita
@@ -571,7 +571,7 @@ Partial Public Class Procedura_guidata
         Return (v * (10 ^ dp))
     End Function
 
-    Private Sub setStato10()
+    Private Sub SetStatoConfigAllarme1()
         ' Index 0 means the alarm is off, and all its settings are disabled.
         If cmbAllarmeOn1.SelectedIndex = 0 Then
             gboxAl1_1.Enabled = False
@@ -587,7 +587,7 @@ Partial Public Class Procedura_guidata
 
     End Sub
 
-    Private Sub setStato11()
+    Private Sub SetStatoConfigAllarme2()
         If cmbAllarme2on.SelectedIndex = 0 Then
             gboxAl2_1.Enabled = False
             gboxAl2_2.Enabled = False
@@ -601,7 +601,7 @@ Partial Public Class Procedura_guidata
         End If
     End Sub
 
-    Private Sub setStato12()
+    Private Sub SetStatoConfigUscita()
         If cmbUscitaOn.SelectedIndex = 0 Then
             gboxUscita1.Enabled = False
             gboxUscita2.Enabled = False

@@ -206,8 +206,8 @@ Partial Public Class Procedura_guidata
     End Sub
 
     Private Sub DP_ValueChanged(sender As Object, e As EventArgs)
-        ' The threshold, hysteresis and low values are captured before setLimits and setStato10 to
-        ' setStato12 run, and are written back afterwards.
+        ' The threshold, hysteresis and low values are captured before setLimits and the alarm and
+        ' output page setups run, and are written back afterwards.
         Dim al1soglia As Double = CType(numAllarme1Soglia.Value, Double)
         Dim al1isteresi As Double = CType(numAllarme1isteresi.Value, Double)
         Dim al2soglia As Double = CType(numAllarme2Soglia.Value, Double)
@@ -220,9 +220,9 @@ Partial Public Class Procedura_guidata
 
         setLimits()
 
-        setStato10()
-        setStato11()
-        setStato12()
+        SetStatoConfigAllarme1()
+        SetStatoConfigAllarme2()
+        SetStatoConfigUscita()
 
         numAllarme1Soglia.Value = al1soglia
         numAllarme1isteresi.Value = al1isteresi
@@ -231,8 +231,8 @@ Partial Public Class Procedura_guidata
         numLO_T.Value = lo_t
     End Sub
 
-    Private Sub ComboBox32_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbUscitaTipo.SelectedIndexChanged
-        setStato12()
+    Private Sub cmbUscitaTipo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbUscitaTipo.SelectedIndexChanged
+        SetStatoConfigUscita()
     End Sub
 
     Private Sub btnSaveCfgFile_Click(sender As Object, e As EventArgs) Handles btnSaveCfgFile.Click, btnSaveCfgFile2.Click

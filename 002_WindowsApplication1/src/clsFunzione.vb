@@ -438,18 +438,18 @@ Public Class clsFunzione
 
         ' The name is padded to 8 characters, and only the first 8 are written. It fills the low
         ' byte of word 6, words 7 to 9, and the high byte of word 10.
-        Dim nomeFunzione() As Char = nome.PadRight(8).ToCharArray
-        tmp(6) = (bScale(0) * 256) + Asc(nomeFunzione(0))
+        Dim caratteriNome() As Char = nome.PadRight(8).ToCharArray
+        tmp(6) = (bScale(0) * 256) + Asc(caratteriNome(0))
         For i As Integer = 0 To 2
-            tmp(7 + i) = (Asc(nomeFunzione(i * 2 + 1)) * 256) + Asc(nomeFunzione(i * 2 + 2))
+            tmp(7 + i) = (Asc(caratteriNome(i * 2 + 1)) * 256) + Asc(caratteriNome(i * 2 + 2))
         Next
 
         ' The unit is padded to 5 characters, and only the first 5 are written. They go in the low
         ' byte of word 10 and in words 11 and 12.
-        Dim unitamisuraFunzione() As Char = unitaMisura.PadRight(5).ToCharArray
-        tmp(10) = (Asc(nomeFunzione(7)) * 256) + Unicode2Ascii(unitamisuraFunzione(0))
+        Dim caratteriUnitaMisura() As Char = unitaMisura.PadRight(5).ToCharArray
+        tmp(10) = (Asc(caratteriNome(7)) * 256) + Unicode2Ascii(caratteriUnitaMisura(0))
         For i As Integer = 0 To 1
-            tmp(11 + i) = (Unicode2Ascii(unitamisuraFunzione(i * 2 + 1)) * 256) + Unicode2Ascii(unitamisuraFunzione(i * 2 + 2))
+            tmp(11 + i) = (Unicode2Ascii(caratteriUnitaMisura(i * 2 + 1)) * 256) + Unicode2Ascii(caratteriUnitaMisura(i * 2 + 2))
         Next
 
         ' The threshold flags use the high nibble for the upper threshold and the low nibble for
@@ -492,11 +492,11 @@ Public Class clsFunzione
             sup = BitConverter.GetBytes(CInt(Me.sogliaSup))
         End If
 
-        Dim isterisisup As Byte()
+        Dim isteresisup As Byte()
         If Me.sogliaSupIsteresiTipoDato = EnumSogliaTipoDato.FloatType Then
-            isterisisup = BitConverter.GetBytes(Me.sogliaSupIsteresi)
+            isteresisup = BitConverter.GetBytes(Me.sogliaSupIsteresi)
         Else
-            isterisisup = BitConverter.GetBytes(CInt(Me.sogliaSupIsteresi))
+            isteresisup = BitConverter.GetBytes(CInt(Me.sogliaSupIsteresi))
         End If
 
         Dim sotto As Byte()
@@ -516,9 +516,9 @@ Public Class clsFunzione
         ' word 21 is always 0, which makes the record exactly RecordLenght (22) words.
         tmp(13) = (x * 256) + sup(3)
         tmp(14) = (sup(2) * 256) + sup(1)
-        tmp(15) = (sup(0) * 256) + isterisisup(3)
-        tmp(16) = (isterisisup(2) * 256) + isterisisup(1)
-        tmp(17) = (isterisisup(0) * 256) + sotto(3)
+        tmp(15) = (sup(0) * 256) + isteresisup(3)
+        tmp(16) = (isteresisup(2) * 256) + isteresisup(1)
+        tmp(17) = (isteresisup(0) * 256) + sotto(3)
         tmp(18) = (sotto(2) * 256) + sotto(1)
         tmp(19) = (sotto(0) * 256) + isteresisotto(3)
         tmp(20) = (isteresisotto(2) * 256) + isteresisotto(1)

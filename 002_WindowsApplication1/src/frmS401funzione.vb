@@ -219,10 +219,10 @@ Public Class frmS401funzione
     Private Sub btnUnitMeas_Click(sender As Object, e As EventArgs) Handles btnUnitMeas.Click
         If _funzioneTmp IsNot Nothing Then
             Try
-                Dim lv As frmCaratteriSpeciali = New frmCaratteriSpeciali(Me.Location, Me.Size)
+                Dim form As frmCaratteriSpeciali = New frmCaratteriSpeciali(Me.Location, Me.Size)
                 'gestisco l' evento dell'' aggiunta di un carattere 
-                AddHandler lv.aggiungiCarattere, AddressOf aggiungiCarattereUnitaMisura
-                lv.Show()
+                AddHandler form.aggiungiCarattere, AddressOf aggiungiCarattereUnitaMisura
+                form.Show()
             Catch ex As Exception
 
             End Try

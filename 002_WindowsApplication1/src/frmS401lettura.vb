@@ -19,21 +19,21 @@ Public Class frmS401lettura
     ''' leaves lettura untouched. Returns True in either case.
     ''' </summary>
     Public Shared Function Initialize(ByRef lettura As clsLettura) As Boolean
-        Dim fun As New frmS401lettura
-        fun._letturaTmp = New clsLettura(lettura)
+        Dim frm As New frmS401lettura
+        frm._letturaTmp = New clsLettura(lettura)
         ' The copy is assigned before these values are set, so the change handlers that fire here
         ' find it and write back the same values.
-        fun.numAddr.Value = fun._letturaTmp.regAddr
-        fun.lblNome.Text = fun._letturaTmp.nome
-        fun.txtUnitMeas.Text = fun._letturaTmp.unitaMisura
+        frm.numAddr.Value = frm._letturaTmp.regAddr
+        frm.lblNome.Text = frm._letturaTmp.nome
+        frm.txtUnitMeas.Text = frm._letturaTmp.unitaMisura
 
 
-        fun.setTipoDato()
+        frm.setTipoDato()
 
-        If fun.ShowDialog() = DialogResult.OK Then
-            lettura.Clone(fun._letturaTmp)
+        If frm.ShowDialog() = DialogResult.OK Then
+            lettura.Clone(frm._letturaTmp)
         End If
-        fun.Dispose()
+        frm.Dispose()
         Return True
     End Function
 

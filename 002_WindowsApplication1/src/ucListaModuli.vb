@@ -1,6 +1,6 @@
 Public Class ucListaModuli
     ''' <summary>
-    ''' Starts empty, so setMasterBusBaudRate and getPosition2 work before initModuli runs.
+    ''' Starts empty, so setMasterBusBaudRate and getPosition work before initModuli runs.
     ''' </summary>
     Public items As ucListaModuliItem() = {}
     Dim menuPos As Integer
@@ -52,7 +52,7 @@ Public Class ucListaModuli
     ''' <summary>
     ''' Maps a content y to an item index by summing heights; with heights of 50, y = 120 gives 2.
     ''' </summary>
-    Private Function getPosition2(ByVal y As Integer) As Integer
+    Private Function getPosition(ByVal y As Integer) As Integer
         Dim itemY As Integer = 0
         Dim nItemY As Integer
         Dim index As Integer
@@ -81,7 +81,7 @@ Public Class ucListaModuli
         Dim pos As Point = PointToClient(Control.MousePosition)
         ' Subtracting AutoScrollPosition.Y turns client y into content y; scrolled 100 with y 30
         ' gives 130, then minus 8.
-        menuPos = getPosition2(pos.Y - AutoScrollPosition.Y - 8)
+        menuPos = getPosition(pos.Y - AutoScrollPosition.Y - 8)
     End Sub
 
     Private Sub AggiungiModuloToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AggiungiModuloToolStripMenuItem.Click
@@ -91,7 +91,7 @@ Public Class ucListaModuli
     Private Sub ucListaModuli_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         Dim posPadre As Point = PointToClient(New Point(e.X, e.Y))
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            menuPos = getPosition2(posPadre.Y - AutoScrollPosition.Y)
+            menuPos = getPosition(posPadre.Y - AutoScrollPosition.Y)
         End If
     End Sub
 
