@@ -643,14 +643,14 @@ Partial Public Class Procedura_guidata
     End Sub
 
     Private Sub ToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem4.Click
-        wkdir = INI_LEGGI(pathFileIni, "GENERAL", "WORKING DIR", "")
+        wkdir = INI_LEGGI(pathFileIni, sezGenerale, keyWkDir, "")
         Dim scegliCartella As New FolderBrowserDialog
         scegliCartella.Description = My.Resources.WorkDir
         scegliCartella.SelectedPath = wkdir
         ' The working folder is saved only when the dialog returns OK.
         If scegliCartella.ShowDialog = Windows.Forms.DialogResult.OK Then
             wkdir = scegliCartella.SelectedPath()
-            INI_SCRIVI(pathFileIni, "GENERAL", "WORKING DIR", wkdir)
+            INI_SCRIVI(pathFileIni, sezGenerale, keyWkDir, wkdir)
         End If
     End Sub
 

@@ -192,7 +192,7 @@ Partial Public Class Procedura_guidata
         Dim v As Version = Nothing
         Dim link As String = ""
         Try
-            Dim appo As String = clsINI.INI_LEGGI(pathFileIni, "GENERAL", "UPDATE", "")
+            Dim appo As String = clsINI.INI_LEGGI(pathFileIni, sezGenerale, keyUpdate, "")
 
             Dim oXmlDocument As XmlTextReader = New XmlTextReader(appo)
             oXmlDocument.DtdProcessing = DtdProcessing.Ignore
@@ -200,7 +200,7 @@ Partial Public Class Procedura_guidata
             Dim node As String = ""
             ' Nothing is parsed unless the root element is named as in UPDATE-NAME. Otherwise v
             ' stays Nothing and the check falls through to "up to date".
-            If oXmlDocument.NodeType = XmlNodeType.Element And oXmlDocument.Name = clsINI.INI_LEGGI(pathFileIni, "GENERAL", "UPDATE-NAME", "") Then
+            If oXmlDocument.NodeType = XmlNodeType.Element And oXmlDocument.Name = clsINI.INI_LEGGI(pathFileIni, sezGenerale, keyUpdateName, "") Then
                 Do While (oXmlDocument.Read())
 
                     If oXmlDocument.NodeType = XmlNodeType.Element Then
@@ -241,7 +241,7 @@ Partial Public Class Procedura_guidata
         Try
             ' The help keyword comes from section "HELP-" plus the culture. The key is the name of
             ' the current stato value, so renaming an EnumStato member needs a matching INI key.
-            keyword = clsINI.INI_LEGGI(pathFileIni, "HELP-" & cult, String.Format("{0}", stato), "")
+            keyword = clsINI.INI_LEGGI(pathFileIni, sezHelp & cult, String.Format("{0}", stato), "")
             Help.ShowHelp(Me, helpFile, HelpNavigator.KeywordIndex, keyword)
         Catch ex As Exception
             ' Any failure falls back to opening the help file without a keyword.

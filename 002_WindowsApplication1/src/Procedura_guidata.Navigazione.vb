@@ -74,7 +74,7 @@ Partial Public Class Procedura_guidata
         Try
             ' The culture is set before InitializeComponent so localized resources load in the
             ' chosen language. If the INI read or the culture name fails, "en" is used.
-            cult = clsINI.INI_LEGGI(pathFileIni, "GENERAL", "LANGUAGE", "en")
+            cult = clsINI.INI_LEGGI(pathFileIni, sezGenerale, keyLang, "en")
             Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(cult)
             Threading.Thread.CurrentThread.CurrentUICulture = System.Globalization.CultureInfo.CreateSpecificCulture(cult)
         Catch ex As Exception
@@ -121,7 +121,7 @@ Partial Public Class Procedura_guidata
         TabControl1.TabPages(0).Text = ""
         btnIndietro.Enabled = False
 		txtStato.Text = My.Resources.StNonConnesso
-		wkdir = clsINI.INI_LEGGI(pathFileIni, "GENERAL", "WORKING DIR", "")
+		wkdir = clsINI.INI_LEGGI(pathFileIni, sezGenerale, keyWkDir, "")
 
 		listaModuli.initModuli()
     End Sub
@@ -130,7 +130,7 @@ Partial Public Class Procedura_guidata
         If (mfc.ShowDialog() = DialogResult.OK) Then
             ' The new language is only saved. It takes effect at the next start, because the
             ' culture is applied in the constructor.
-            clsINI.INI_SCRIVI(pathFileIni, "GENERAL", "LANGUAGE", mfc.cult)
+            clsINI.INI_SCRIVI(pathFileIni, sezGenerale, keyLang, mfc.cult)
             If (b) Then
                 visualizzaMsg(My.Resources.avvertimentoRestart)
             End If

@@ -76,7 +76,7 @@ Public Class clsFunzioneIni
         Dim tmp As New clsFunzioneIni
         Try
             tmp._nome = nome
-            Dim v As String() = clsINI.INI_LEGGI(path, "FUNCTIONS LIST-" & culture, nome, "").Split(","c)
+            Dim v As String() = clsINI.INI_LEGGI(path, sezFunctions & culture, nome, "").Split(","c)
             tmp._tipoFunzione = CInt(v(0))
             tmp._tipoDatoFunzione = CInt(v(1))
             tmp._op1tipoDato = CInt(v(2))
@@ -178,9 +178,9 @@ Public Class clsFunzioneIniList
     ''' </summary>
     Public Shared Function Load(ByVal path As String) As Boolean
         Try
-            Dim culture As String = clsINI.INI_LEGGI(path, "GENERAL", "LANGUAGE", "en")
+            Dim culture As String = clsINI.INI_LEGGI(path, sezGenerale, keyLang, "en")
 
-            Dim lista() As String = clsINI.INI_LEGGI(path, "FUNCTIONS LIST-" & culture)
+            Dim lista() As String = clsINI.INI_LEGGI(path, sezFunctions & culture)
             For i As Integer = 0 To lista.Length - 1
                 Dim item As clsFunzioneIni = clsFunzioneIni.Initialize(path, lista(i), culture)
                 If item IsNot Nothing Then _items.Add(item)

@@ -144,14 +144,14 @@ Public Class clsModuleIni
             retVal._name = name
             ' Path.Combine returns the INI value unchanged when it is already a rooted path.
             ' Otherwise it is taken relative to pathExe.
-            retVal._pathModule = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(pathFileIni, "MODULES LIST", name, ""))
-            retVal._pathRegk = clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "REGK", "")
-            retVal._pexe = clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "PEXE", "")
+            retVal._pathModule = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(pathFileIni, sezModules, name, ""))
+            retVal._pathRegk = clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModuleRegk, "")
+            retVal._pexe = clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModulePexe, "")
 
             ' Format is "NumBits,StartBit", for example "4,0" gives 4 bits starting at bit 0.
             ' A value without a comma throws on vInfo(1), and the outer catch ends all further
             ' loading. A non-numeric part leaves 0.
-            Dim info As String = clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "DIP SWITCH BAUD RATE", "")
+            Dim info As String = clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModuleDipSwitchBaudRate, "")
             Dim vInfo() As String
             If info.Length > 0 Then
                 vInfo = info.Split(","c)
@@ -159,7 +159,7 @@ Public Class clsModuleIni
                 Integer.TryParse(vInfo(1), retVal._dipSwitchBaudRate.StartBit)
             End If
 
-            info = clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "DIP SWITCH ADDRESS", "")
+            info = clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModuleDipSwitchAddress, "")
             If info.Length > 0 Then
                 vInfo = info.Split(","c)
                 Integer.TryParse(vInfo(0), retVal._dipSwitchAddress.NumBits)
@@ -169,7 +169,7 @@ Public Class clsModuleIni
             ' Flat list of pairs "rate,code,rate,code", for example "9600,1,19200,2" gives two
             ' BaudRate entries. An odd count throws on vInfo(i + 1). Pairs added before that
             ' are kept, but images and registers are not loaded.
-            info = clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "BAUD RATES", "")
+            info = clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModuleBaudRates, "")
             If info.Length > 0 Then
                 vInfo = info.Split(","c)
                 For i = 0 To vInfo.Length - 1 Step 2
@@ -182,14 +182,14 @@ Public Class clsModuleIni
 
             ' An empty or unreadable path falls back to the annulla_trasp resource instead of
             ' leaving the image Nothing.
-            info = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "LIST IMAGE PATH", ""))
+            info = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModuleImagePathList, ""))
             Try
                 retVal._imageSmall = Image.FromFile(info)
             Catch ex As Exception
                 retVal._imageSmall = My.Resources.annulla_trasp
             End Try
 
-            info = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "BUS IMAGE PATH", ""))
+            info = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModuleImagePathBus, ""))
             Try
                 retVal._imageNormal = Image.FromFile(info)
             Catch ex As Exception
@@ -198,18 +198,18 @@ Public Class clsModuleIni
 
             ' Register names are the keys of each section, and their values go to Init. The
             ' list order follows the key order returned by INI_LEGGI.
-            retVal._pathRegisters = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(retVal._pathModule, "MODULE CFG", "REGISTERS CFG PATH", ""))
+            retVal._pathRegisters = IO.Path.Combine(pathExe, clsINI.INI_LEGGI(retVal._pathModule, sezModuleMain, keyModuleRegPath, ""))
             Dim vRegisters() As String
-            vRegisters = clsINI.INI_LEGGI(retVal._pathRegisters, "READ REGISTERS")
+            vRegisters = clsINI.INI_LEGGI(retVal._pathRegisters, sezRegisters)
             For i = 0 To vRegisters.Length - 1
-                info = clsINI.INI_LEGGI(retVal._pathRegisters, "READ REGISTERS", vRegisters(i), "")
+                info = clsINI.INI_LEGGI(retVal._pathRegisters, sezRegisters, vRegisters(i), "")
                 Dim newReg As New RegisterReadIni
                 newReg.Init(vRegisters(i), info)
                 retVal._listRegisterRead.Add(newReg)
             Next
-            vRegisters = clsINI.INI_LEGGI(retVal._pathRegisters, "WRITE REGISTERS")
+            vRegisters = clsINI.INI_LEGGI(retVal._pathRegisters, sezRegistersW)
             For i = 0 To vRegisters.Length - 1
-                info = clsINI.INI_LEGGI(retVal._pathRegisters, "WRITE REGISTERS", vRegisters(i), "")
+                info = clsINI.INI_LEGGI(retVal._pathRegisters, sezRegistersW, vRegisters(i), "")
                 Dim newReg As New RegisterWriteIni
                 newReg.Init(vRegisters(i), info)
                 retVal._listRegisterWrite.Add(newReg)

@@ -20,7 +20,7 @@ Public Class clsModuleIniList
     Public Shared Function Load(path As String) As Boolean
         Try
             Dim lista() As String = {}
-            lista = clsINI.INI_LEGGI(path, "MODULES LIST")
+            lista = clsINI.INI_LEGGI(path, sezModules)
             ReDim Preserve lista(lista.Length - 2)
             For i = 0 To lista.Length - 1
                 _items.Add(clsModuleIni.Initialize(lista(i)))

@@ -86,13 +86,13 @@ Class clsS401cfg
                 'Moduli definiti
                 _listModuli.Clear()
                 'uso una chiave perchè anche se l'indice dell'array chiavi è sempre corretto non è detto che il modulo nella posizione x sia nella posizione x della lista.
-                vChiavi = clsINI.INI_LEGGI(path, "MODBUS MASTER BUS CONFIGURATION")
+                vChiavi = clsINI.INI_LEGGI(path, sezBus)
                 ' The loop bound is the numeric value of the last key, which matches the keys
                 ' "0".."n-1" that Save writes. A non-numeric last key makes CInt throw. An
                 ' empty key array makes the index -1 throw.
                 For chiave = 0 To CInt(vChiavi(vChiavi.Length - 1))
                     'valore nel formato id,indirizzo,nome
-                    value = clsINI.INI_LEGGI(path, "MODBUS MASTER BUS CONFIGURATION", vChiavi(chiave), "")
+                    value = clsINI.INI_LEGGI(path, sezBus, vChiavi(chiave), "")
                     Dim newModule As New clsModule(value)
                     If clsModuleIniList.Exists(newModule.Name) Then
                         _listModuli.Add(newModule)
@@ -106,10 +106,10 @@ Class clsS401cfg
                 'letture definite
                 _listLetture.Clear()
                 'uso una chiave perchè anche se l'indice dell'array chiavi è sempre corretto non è detto che il modulo nella posizione x sia nella posizione x della lista.
-                vChiavi = clsINI.INI_LEGGI(path, "READS CONFIGURATION")
+                vChiavi = clsINI.INI_LEGGI(path, sezLetture)
                 For chiave = 0 To CInt(vChiavi(vChiavi.Length - 1))
                     'valore nel formato comando,indirizzoModulo,indirizzoRegistro,nome,%usoControllo
-                    value = clsINI.INI_LEGGI(path, "READS CONFIGURATION", vChiavi(chiave), "")
+                    value = clsINI.INI_LEGGI(path, sezLetture, vChiavi(chiave), "")
                     _listLetture.Add(clsLettura.InitializeByString(value))
                 Next
             Catch ex As Exception
@@ -120,10 +120,10 @@ Class clsS401cfg
                 'funzioni definite
                 _listFunzioni.Clear()
                 'uso una chiave perchè anche se l'indice dell'array chiavi è sempre corretto non è detto che il modulo nella posizione x sia nella posizione x della lista.
-                vChiavi = clsINI.INI_LEGGI(path, "FUNCTIONS CONFIGURATION")
+                vChiavi = clsINI.INI_LEGGI(path, sezFunzioni)
                 For chiave = 0 To CInt(vChiavi(vChiavi.Length - 1))
                     'valore nel formato funzione,lettura relativa, nome
-                    value = clsINI.INI_LEGGI(path, "FUNCTIONS CONFIGURATION", vChiavi(chiave), "")
+                    value = clsINI.INI_LEGGI(path, sezFunzioni, vChiavi(chiave), "")
                     _listFunzioni.Add(clsFunzione.InitializeByString(value))
                 Next
             Catch ex As Exception
@@ -134,10 +134,10 @@ Class clsS401cfg
                 'scritture definite
                 _listScritture.Clear()
                 'uso una chiave perchè anche se l'indice dell'array chiavi è sempre corretto non è detto che il modulo nella posizione x sia nella posizione x della lista.
-                vChiavi = clsINI.INI_LEGGI(path, "WRITES CONFIGURATION")
+                vChiavi = clsINI.INI_LEGGI(path, sezScritture)
                 For chiave = 0 To CInt(vChiavi(vChiavi.Length - 1))
                     'valore nel formato comando,indirizzoModulo,indirizzoRegistro,nome,funzione di controllo
-                    value = clsINI.INI_LEGGI(path, "WRITES CONFIGURATION", vChiavi(chiave), "")
+                    value = clsINI.INI_LEGGI(path, sezScritture, vChiavi(chiave), "")
                     Dim newScrittura As clsScrittura = clsScrittura.InitializeByString(value)
                     _listScritture.Add(newScrittura)
                 Next
@@ -167,16 +167,16 @@ Class clsS401cfg
         '   0=PARAMETRI TRA VIRGOLA
 
         For Each clsMod In _listModuli
-            clsINI.INI_SCRIVI(path, "MODBUS MASTER BUS CONFIGURATION", _listModuli.IndexOf(clsMod).ToString, clsMod.encode)
+            clsINI.INI_SCRIVI(path, sezBus, _listModuli.IndexOf(clsMod).ToString, clsMod.encode)
         Next
         For Each clsRd In _listLetture
-            clsINI.INI_SCRIVI(path, "READS CONFIGURATION", _listLetture.IndexOf(clsRd).ToString, clsRd.encode)
+            clsINI.INI_SCRIVI(path, sezLetture, _listLetture.IndexOf(clsRd).ToString, clsRd.encode)
         Next
         For Each clsFnz In _listFunzioni
-            clsINI.INI_SCRIVI(path, "FUNCTIONS CONFIGURATION", _listFunzioni.IndexOf(clsFnz).ToString, clsFnz.encode)
+            clsINI.INI_SCRIVI(path, sezFunzioni, _listFunzioni.IndexOf(clsFnz).ToString, clsFnz.encode)
         Next
         For Each clsWr In _listScritture
-            clsINI.INI_SCRIVI(path, "WRITES CONFIGURATION", _listScritture.IndexOf(clsWr).ToString, clsWr.encode)
+            clsINI.INI_SCRIVI(path, sezScritture, _listScritture.IndexOf(clsWr).ToString, clsWr.encode)
         Next
     End Sub
     Public Shared ReadOnly Property ModBusMasterBaudRate As Integer
