@@ -83,7 +83,7 @@ Partial Public Class Procedura_guidata
             clsS401cfg.ListModuli.Clear()
 
             'read letture seriali
-            For j As Integer = 0 To 19
+            For j As Integer = 0 To max_letture - 1
                 regconfig = mRtu.Read_Holding_Registers(clsLettura.LogicStartAddress + clsLettura.RecordLenght * j, clsLettura.RecordLenght)
                 If regconfig.Length = 0 Then
                     rcvModbusError(Nothing)
@@ -101,7 +101,7 @@ Partial Public Class Procedura_guidata
                             Dim r = oReg.Name
                             ' Register names are matched on at most their first 8 characters,
                             ' ignoring case.
-                            If r.Length > 8 Then r = r.Substring(0, 8)
+                            If r.Length > max_caratteri_nome_lettura Then r = r.Substring(0, max_caratteri_nome_lettura)
                             If lett.nome.ToLower = r.ToLower Then
                                 'trovato definizione registro, controllo se esiste il modulo....
                                 Dim ModDef As clsModule = Nothing
@@ -158,7 +158,7 @@ Partial Public Class Procedura_guidata
                 End If
 
                 'aggiorno la pbar
-                pBar2.Value = 10 + (j / 20) * 50 'su 20 letture
+                pBar2.Value = 10 + (j / max_letture) * 50 'su 20 letture
             Next
             ' Only moves the bar from 60 to 96; there is no device I/O here.
             For i = 0 To 9

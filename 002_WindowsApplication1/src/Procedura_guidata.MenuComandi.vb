@@ -299,7 +299,7 @@ Partial Public Class Procedura_guidata
 
     Private Sub btnFunzioneAggiungi_Click(sender As Object, e As EventArgs) Handles btnFunzioneAggiungi.Click
         ' Adding stops once the list holds exactly 10 functions.
-        If clsS401cfg.ListFunzioni.Count = 10 Then
+        If clsS401cfg.ListFunzioni.Count = max_funzioni Then
             visualizzaMsgErrore(My.Resources.raggiunteMaxFunzioni, Nothing)
             Exit Sub
         End If

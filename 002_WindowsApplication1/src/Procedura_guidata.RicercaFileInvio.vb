@@ -75,7 +75,7 @@ Partial Public Class Procedura_guidata
             ' The device is recognised only when six registers come back and the high byte of
             ' register 0 is 0x25; the low byte is the firmware revision, so 0x2503 gives revision
             ' 3.
-            If reply.Length = 6 AndAlso reply(0) \ 256 = &H25 Then
+            If reply.Length = 6 AndAlso reply(0) \ 256 = deviceID_S401 Then
                 firmwareRevision = reply(0) And 255
                 ' The port is closed on every outcome, so the next probe or the send can reopen it
                 ' with other settings.
@@ -434,11 +434,11 @@ Partial Public Class Procedura_guidata
             pBar1.Value = 10
 
             'write empty records
-            For cc As Integer = 0 To 19
+            For cc As Integer = 0 To max_letture - 1
                 Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + CInt(clsLettura.RecordLenght * cc), clsLettura.RecordLenght, clsLettura.GetModbusEmptyRecord)
                 ' The progress bar moves in bands: empty records 10 to 25, readings 25 to 40
                 ' (scaled for 20), functions 40 to 60 and writes 60 to 80 (scaled for 10).
-                pBar1.Value = 10 + cc / 20 * 15
+                pBar1.Value = 10 + cc / max_letture * 15
                 If risp3.Length = 0 Then
                     sendModbusError(Nothing, sh)
                     Return False
@@ -450,7 +450,7 @@ Partial Public Class Procedura_guidata
             'write Letture
             For cc As Integer = 0 To clsS401cfg.ListLetture.Count - 1
                 Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + CInt(clsLettura.RecordLenght * cc), clsLettura.RecordLenght, clsS401cfg.ListLetture(cc).GetModbusRecord)
-                pBar1.Value = 25 + cc / 20 * 15
+                pBar1.Value = 25 + cc / max_letture * 15
                 If risp3.Length = 0 Then
                     sendModbusError(Nothing, sh)
                     Return False
@@ -460,7 +460,7 @@ Partial Public Class Procedura_guidata
             'write Funzioni
             For cc As Integer = 0 To clsS401cfg.ListFunzioni.Count - 1
                 Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsFunzione.LogicStartAddress + CInt(clsFunzione.RecordLenght * cc), clsFunzione.RecordLenght, clsS401cfg.ListFunzioni(cc).GetModbusRecord)
-                pBar1.Value = 40 + cc / 10 * 20
+                pBar1.Value = 40 + cc / max_funzioni * 20
                 If risp3.Length = 0 Then
                     sendModbusError(Nothing, sh)
                     Return False
@@ -470,7 +470,7 @@ Partial Public Class Procedura_guidata
             'write Scritture
             For cc As Integer = 0 To clsS401cfg.ListScritture.Count - 1
                 Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsScrittura.LogicStartAddress + CInt(clsScrittura.RecordLenght * cc), clsScrittura.RecordLenght, clsS401cfg.ListScritture(cc).GetModbusRecord)
-                pBar1.Value = 60 + cc / 10 * 20
+                pBar1.Value = 60 + cc / max_scritture * 20
                 If risp3.Length = 0 Then
                     sendModbusError(Nothing, sh)
                     Return False
@@ -499,7 +499,7 @@ Partial Public Class Procedura_guidata
                     Outlhdata(ind) += &H80
                 End If
                 Outlhdata(ind) += l.nCifre * &H20
-                Outlhdata(ind) += (20 + kk)
+                Outlhdata(ind) += (max_letture + kk)
                 ind += 1
                 kk += 1
             Next

@@ -438,7 +438,7 @@ Public Class clsFunzione
 
         ' The name is padded to 8 characters, and only the first 8 are written. It fills the low
         ' byte of word 6, words 7 to 9, and the high byte of word 10.
-        Dim caratteriNome() As Char = nome.PadRight(8).ToCharArray
+        Dim caratteriNome() As Char = nome.PadRight(max_caratteri_nome_funzione).ToCharArray
         tmp(6) = (bScale(0) * 256) + Asc(caratteriNome(0))
         For i As Integer = 0 To 2
             tmp(7 + i) = (Asc(caratteriNome(i * 2 + 1)) * 256) + Asc(caratteriNome(i * 2 + 2))
@@ -446,7 +446,7 @@ Public Class clsFunzione
 
         ' The unit is padded to 5 characters, and only the first 5 are written. They go in the low
         ' byte of word 10 and in words 11 and 12.
-        Dim caratteriUnitaMisura() As Char = unitaMisura.PadRight(5).ToCharArray
+        Dim caratteriUnitaMisura() As Char = unitaMisura.PadRight(max_caratteri_unita_misura).ToCharArray
         tmp(10) = (Asc(caratteriNome(7)) * 256) + Unicode2Ascii(caratteriUnitaMisura(0))
         For i As Integer = 0 To 1
             tmp(11 + i) = (Unicode2Ascii(caratteriUnitaMisura(i * 2 + 1)) * 256) + Unicode2Ascii(caratteriUnitaMisura(i * 2 + 2))

@@ -345,12 +345,12 @@ Public Class clsLettura
 
             ' PadRight fills the registers up to the last character
             ' Write name on the name registers
-            Dim iChar() = nome.PadRight(8).ToCharArray()
+            Dim iChar() = nome.PadRight(max_caratteri_nome_lettura).ToCharArray()
             For i As Integer = 0 To 3
                 register(6 + i) = Asc(iChar(2 * i)) * 256 + Asc(iChar(2 * i + 1))
             Next
             ' The unit takes 5 characters, and the low byte of register 12 stays 0.
-            iChar = unitaMisura.PadRight(5).ToCharArray()
+            iChar = unitaMisura.PadRight(max_caratteri_unita_misura).ToCharArray()
             For i As Integer = 0 To 1
                 register(10 + i) = Unicode2Ascii(iChar(2 * i)) * 256 + Unicode2Ascii(iChar(2 * i + 1))
             Next

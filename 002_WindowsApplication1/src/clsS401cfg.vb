@@ -260,8 +260,8 @@ Class clsS401cfg
     ''' Lowest free address in 1..253. For example, with addresses {1,2,4} in use it returns 3.
     ''' </summary>
     Private Shared Function nextAddrFree() As Integer
-        Dim i As Integer = 1
-        Do While i <= 253
+        Dim i As Integer = busAddressMin
+        Do While i <= busAddressMax
             If Not existAddr(i) Then Return i
             i += 1
         Loop

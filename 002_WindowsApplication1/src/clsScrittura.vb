@@ -451,7 +451,7 @@ Public Class clsScrittura
         ElseIf clsS401cfg.ListFunzioni.Count > 0 Then
             ' Function indices start at 20; readings use their list position. The index must fit
             ' in one byte.
-            sourceIndex = 20 + clsS401cfg.ListFunzioni.IndexOf(clsS401cfg.GetFunzioneByName(SourceName))
+            sourceIndex = max_letture + clsS401cfg.ListFunzioni.IndexOf(clsS401cfg.GetFunzioneByName(SourceName))
         End If
 
         ' Word 1 holds the register address low byte, then the source index; in the example above
@@ -465,7 +465,7 @@ Public Class clsScrittura
         If triggerEnable = True Then
             triggerSetting += &H80
 
-            If triggerSoglia = 1 Then triggerSetting += &H20
+            If triggerSoglia = EnumTriggerSoglia.Inferiore Then triggerSetting += &H20
 
             Select Case triggerMode
                 Case EnumTriggerMode.WriteBooleanFalse

@@ -206,8 +206,8 @@ Public Class frmS401funzione
     Private Sub txtUnitMeas_TextChanged(sender As Object, e As EventArgs) Handles txtUnitMeas.TextChanged
         If _funzioneTmp IsNot Nothing Then
             Dim newVal As String = txtUnitMeas.Text
-            If newVal.Length > 5 Then
-                newVal = newVal.Substring(0, 5)
+            If newVal.Length > max_caratteri_unita_misura Then
+                newVal = newVal.Substring(0, max_caratteri_unita_misura)
             End If
 
             txtUnitMeas.Text = newVal

@@ -7,7 +7,7 @@ Public Class frmS401lettura
     ''' </summary>
     Private Sub New()
         InitializeComponent()
-        txtUnitMeas.MaxLength = 5
+        txtUnitMeas.MaxLength = max_caratteri_unita_misura
         Me.AcceptButton = btnOK
         Me.CancelButton = btnCancel
         btnOK.DialogResult = Windows.Forms.DialogResult.OK

@@ -147,7 +147,7 @@ Public Class frmSetLettureScritture
             ' Example: 18 readings, 3 of them checked here at load, user checks 3 more: 18 + 6 - 3
             ' = 21, OK disabled.
             Dim us = clsS401cfg.ListLetture.Count + checkedCount - _initialSelectedItems
-            If us > 20 Then
+            If us > max_letture Then
                 Procedura_guidata.visualizzaMsgErrore(My.Resources.raggiunteMaxLetture, Nothing)
                 btnOk.Enabled = False
             Else
@@ -155,7 +155,7 @@ Public Class frmSetLettureScritture
             End If
         Else
             Dim us = clsS401cfg.ListScritture.Count + checkedCount - _initialSelectedItems
-            If us > 10 Then
+            If us > max_scritture Then
                 Procedura_guidata.visualizzaMsgErrore(My.Resources.raggiunteMaxScritture, Nothing)
                 btnOk.Enabled = False
             Else

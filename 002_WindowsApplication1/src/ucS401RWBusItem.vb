@@ -40,12 +40,12 @@ Public Class ucS401RWBusItem
         'se è stata raggiunta la capienza  massima esce
         If _busMode = frmSetLettureScritture.EnumSettingType.Reading Then
             ' A click at the limit shows an error and raises no event.
-            If clsS401cfg.ListLetture.Count = 20 Then
+            If clsS401cfg.ListLetture.Count = max_letture Then
                 Procedura_guidata.visualizzaMsgErrore(My.Resources.raggiunteMaxLetture, Nothing)
                 Exit Sub
             End If
         Else
-            If clsS401cfg.ListScritture.Count = 10 Then
+            If clsS401cfg.ListScritture.Count = max_scritture Then
                 Procedura_guidata.visualizzaMsgErrore(My.Resources.raggiunteMaxScritture, Nothing)
                 Exit Sub
             End If

@@ -127,8 +127,8 @@ Public Class ucS401funzioneItem
             ' The box shows at most 8 characters. Setting the text raises txtNome_TextChanged,
             ' which has no _disableEvents check, so a longer name is shortened in _funzione too,
             ' e.g. "ABCDEFGHIJ" becomes "ABCDEFGH".
-            If _funzione.nome.Length > 8 Then
-                txtNome.Text = _funzione.nome.Substring(0, 8)
+            If _funzione.nome.Length > max_caratteri_nome_funzione Then
+                txtNome.Text = _funzione.nome.Substring(0, max_caratteri_nome_funzione)
             Else
                 txtNome.Text = _funzione.nome
             End If

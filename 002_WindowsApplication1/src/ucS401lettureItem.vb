@@ -32,8 +32,8 @@ Public Class ucS401lettureItem
       Return Integer.Parse(lblNum.Text)
     End Get
     Set(value As Integer)
-      If value < 1 Or value > 20 Then
-        Throw New System.ArgumentOutOfRangeException(String.Format("il range di letture va da 1 a {0}", 20))
+      If value < 1 Or value > max_letture Then
+        Throw New System.ArgumentOutOfRangeException(String.Format("il range di letture va da 1 a {0}", max_letture))
       End If
       lblNum.Text = value.ToString()
     End Set
@@ -77,8 +77,8 @@ Public Class ucS401lettureItem
 
       ' Only the first 8 characters are shown, so "ABCDEFGHIJ" becomes "ABCDEFGH". Validated
       ' writes this shortened text back to the reading.
-      If lettura.nome.Length > 8 Then
-        _LetturaItem.txtNome.Text = lettura.nome.Substring(0, 8)
+      If lettura.nome.Length > max_caratteri_nome_lettura Then
+        _LetturaItem.txtNome.Text = lettura.nome.Substring(0, max_caratteri_nome_lettura)
       Else
         _LetturaItem.txtNome.Text = lettura.nome
       End If
