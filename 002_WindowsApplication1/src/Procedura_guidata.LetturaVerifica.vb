@@ -50,8 +50,7 @@ Partial Public Class Procedura_guidata
             cmbModBusSlaveOnOff.SelectedIndex = 0
 
             'acquisizione config byte
-            Dim regconfig(6) As Integer
-            regconfig = mRtu.Read_Holding_Registers(0, 7)
+            Dim regconfig() As Integer = mRtu.Read_Holding_Registers(0, 7)
 
             If regconfig.Length = 0 Then
                 rcvModbusError(Nothing)
@@ -321,8 +320,7 @@ Partial Public Class Procedura_guidata
             mRtu.Address = numModbusAddr.Value
             mRtu.Timeout = 300
             ' acquisizione statusBits
-            Dim reply(-1) As Integer
-            reply = mRtu.Read_Holding_Registers(2, 1)
+            Dim reply() As Integer = mRtu.Read_Holding_Registers(2, 1)
             Dim statusBits As Integer = reply(0) \ 256
             ' tipo uscita analogica
             reply = mRtu.Read_Holding_Registers(27, 1)
@@ -395,8 +393,8 @@ Partial Public Class Procedura_guidata
             reply = mRtu.Read_Holding_Registers(7, 1)
             ' Register 7: bits 8..11 give the decimals for the value from registers 41..42, and
             ' bits 0..3 give the decimals for registers 43..44.
-            Dim decFlow As Object = (reply(0) And 3840) \ 256  'visPrec
-            Dim decscale As Object = reply(0) And 15
+            Dim decFlow As Integer = (reply(0) And 3840) \ 256  'visPrec
+            Dim decscale As Integer = reply(0) And 15
 
 
             reply = mRtu.Read_Holding_Registers(39, 1)
@@ -719,10 +717,9 @@ Partial Public Class Procedura_guidata
         Dim hi_t_test As Double = (numUscitaMax.Maximum - q) / m
 
         'controlla range
-        Dim lo_t As Double = lo_t_test
-        If (lo_t >= numLO_T.Minimum And lo_t <= numLO_T.Maximum) AndAlso (hi_t_test >= numHI_T.Minimum And hi_t_test <= numHI_T.Maximum) Then
+        If (lo_t_test >= numLO_T.Minimum And lo_t_test <= numLO_T.Maximum) AndAlso (hi_t_test >= numHI_T.Minimum And hi_t_test <= numHI_T.Maximum) Then
             newHI_T_S311A = hi_t_test
-            newLO_T_S311A = lo_t
+            newLO_T_S311A = lo_t_test
             Exit Sub
         End If
         resetT()
@@ -846,7 +843,7 @@ Partial Public Class Procedura_guidata
             End If
 
             reply = mRtu.Read_Holding_Registers(7, 1)
-            Dim decscale As Object = reply(0) And 15
+            Dim decscale As Integer = reply(0) And 15
 
             'lettura valori da inviare
             Dim frmtot As New frmSetTotalizzatore(flowDecMax, totLong, decscale)

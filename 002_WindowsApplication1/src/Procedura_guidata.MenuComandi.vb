@@ -192,9 +192,7 @@ Partial Public Class Procedura_guidata
         Dim v As Version = Nothing
         Dim link As String = ""
         Try
-            Dim appo As String = clsINI.INI_LEGGI(pathFileIni, sezGenerale, keyUpdate, "")
-
-            Dim oXmlDocument As XmlTextReader = New XmlTextReader(appo)
+            Dim oXmlDocument As XmlTextReader = New XmlTextReader(clsINI.INI_LEGGI(pathFileIni, sezGenerale, keyUpdate, ""))
             oXmlDocument.DtdProcessing = DtdProcessing.Ignore
             oXmlDocument.MoveToContent()
             Dim node As String = ""

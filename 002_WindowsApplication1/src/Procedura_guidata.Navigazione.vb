@@ -670,15 +670,13 @@ Partial Public Class Procedura_guidata
     End Sub
 
     Private Function exampleDP(ByVal v As Integer) As String
-        Dim m As Integer = v
-
         Dim k As Double
-        ' k is never assigned, so the result is zero with m decimals. m = 2 gives "0.00", and m ≤
+        ' k is never assigned, so the result is zero with v decimals. v = 2 gives "0.00", and v ≤
         ' 0 gives "0".
         Dim s As String = "{0:0"
-        If (m > 0) Then
+        If (v > 0) Then
             s = s & "."
-            For i As Integer = 1 To m
+            For i As Integer = 1 To v
                 s = s & "0"
             Next
             s = s & "}"
@@ -690,13 +688,11 @@ Partial Public Class Procedura_guidata
     End Function
 
     Private Function exampleDP_HI_E(ByVal v As Integer) As String
-        Dim m As Integer = v
-
         Dim k As Double
         Dim s As String = "{0:0"
-        If (m > 0) Then
+        If (v > 0) Then
             s = s & "."
-            For i As Integer = 1 To m
+            For i As Integer = 1 To v
                 s = s & "0"
             Next
             s = s & "}"
@@ -709,7 +705,6 @@ Partial Public Class Procedura_guidata
 
     Private Function exampleTotDP(ByVal v As Integer) As String
         Dim s As String = ""
-        Dim m As Integer = v
         Dim c As Integer
 
         If (currentModel = EnumS401models.v2) Then
@@ -718,12 +713,12 @@ Partial Public Class Procedura_guidata
             c = ncifre
         End If
 
-        ' This builds a sample of c digits with the point after digit c − m. For example, c = 4
-        ' and m = 1 gives "123.4", and v2 with c = 7 and m = 2 gives "12345.67". When m ≥ c the
+        ' This builds a sample of c digits with the point after digit c − v. For example, c = 4
+        ' and v = 1 gives "123.4", and model v2 (c = 7) with v = 2 gives "12345.67". When v ≥ c the
         ' point is never placed.
         For i As Integer = 1 To c
-            If m > 0 Then
-                If Not i = c - m Then
+            If v > 0 Then
+                If Not i = c - v Then
                     s = s & String.Format("{0:d1}", i)
                 Else
                     s = s & String.Format("{0:d1}", i) & "."
@@ -752,9 +747,7 @@ Partial Public Class Procedura_guidata
 
     '--- Ricerca offline ----------------------------------------------------------------------------------------------
     Private Function ricercaOffline() As Boolean
-        Dim coms() As String = {}
-
-        coms = mCom.Get_Serial()
+        Dim coms() As String = mCom.Get_Serial()
         Array.Sort(coms)
         Array.Reverse(coms)
 

@@ -69,8 +69,7 @@ Partial Public Class Procedura_guidata
             mRtu.Timeout = 100
             mRtu.Address = addr
 
-            Dim reply(-1) As Integer
-            reply = mRtu.Read_Holding_Registers(&H0, 6)
+            Dim reply() As Integer = mRtu.Read_Holding_Registers(&H0, 6)
 
             ' The device is recognised only when six registers come back and the high byte of
             ' register 0 is 0x25; the low byte is the firmware revision, so 0x2503 gives revision
@@ -435,7 +434,7 @@ Partial Public Class Procedura_guidata
 
             'write empty records
             For cc As Integer = 0 To max_letture - 1
-                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + CInt(clsLettura.RecordLenght * cc), clsLettura.RecordLenght, clsLettura.GetModbusEmptyRecord)
+                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + clsLettura.RecordLenght * cc, clsLettura.RecordLenght, clsLettura.GetModbusEmptyRecord)
                 ' The progress bar moves in bands: empty records 10 to 25, readings 25 to 40
                 ' (scaled for 20), functions 40 to 60 and writes 60 to 80 (scaled for 10).
                 pBar1.Value = 10 + cc / max_letture * 15
@@ -449,7 +448,7 @@ Partial Public Class Procedura_guidata
 
             'write Letture
             For cc As Integer = 0 To clsS401cfg.ListLetture.Count - 1
-                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + CInt(clsLettura.RecordLenght * cc), clsLettura.RecordLenght, clsS401cfg.ListLetture(cc).GetModbusRecord)
+                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsLettura.LogicStartAddress + clsLettura.RecordLenght * cc, clsLettura.RecordLenght, clsS401cfg.ListLetture(cc).GetModbusRecord)
                 pBar1.Value = 25 + cc / max_letture * 15
                 If risp3.Length = 0 Then
                     sendModbusError(Nothing, sh)
@@ -459,7 +458,7 @@ Partial Public Class Procedura_guidata
             Next
             'write Funzioni
             For cc As Integer = 0 To clsS401cfg.ListFunzioni.Count - 1
-                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsFunzione.LogicStartAddress + CInt(clsFunzione.RecordLenght * cc), clsFunzione.RecordLenght, clsS401cfg.ListFunzioni(cc).GetModbusRecord)
+                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsFunzione.LogicStartAddress + clsFunzione.RecordLenght * cc, clsFunzione.RecordLenght, clsS401cfg.ListFunzioni(cc).GetModbusRecord)
                 pBar1.Value = 40 + cc / max_funzioni * 20
                 If risp3.Length = 0 Then
                     sendModbusError(Nothing, sh)
@@ -469,7 +468,7 @@ Partial Public Class Procedura_guidata
             Next
             'write Scritture
             For cc As Integer = 0 To clsS401cfg.ListScritture.Count - 1
-                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsScrittura.LogicStartAddress + CInt(clsScrittura.RecordLenght * cc), clsScrittura.RecordLenght, clsS401cfg.ListScritture(cc).GetModbusRecord)
+                Dim risp3() As Byte = mRtu.Write_Multiple_Register(clsScrittura.LogicStartAddress + clsScrittura.RecordLenght * cc, clsScrittura.RecordLenght, clsS401cfg.ListScritture(cc).GetModbusRecord)
                 pBar1.Value = 60 + cc / max_scritture * 20
                 If risp3.Length = 0 Then
                     sendModbusError(Nothing, sh)
@@ -579,9 +578,9 @@ Partial Public Class Procedura_guidata
         ' This is a signed 32-bit value spread over two registers, high word first. When the sign
         ' bit is set, 2^32 is subtracted, so 0xFFFF,0xFFFE gives -2.
         If (reply(ind) And &H8000) <> 0 Then
-            val = CLng(reply(ind) * &H10000L + reply(ind + 1) - &H100000000L)
+            val = reply(ind) * &H10000L + reply(ind + 1) - &H100000000L
         Else
-            val = CLng(reply(ind) * &H10000L + reply(ind + 1))
+            val = reply(ind) * &H10000L + reply(ind + 1)
         End If
         Return val
     End Function

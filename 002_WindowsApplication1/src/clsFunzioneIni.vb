@@ -46,7 +46,7 @@ Public Class clsFunzioneIni
     ''' True if any operand is boolean. A function with mixed operand types is boolean and numeric
     ''' at once, so it appears in both OnlyBoolean and OnlyNumeric.
     ''' </summary>
-    Public ReadOnly Property IsBoolean
+    Public ReadOnly Property IsBoolean As Boolean
         Get
             Return _op1tipoDato = clsFunzione.EnumTipoDatoOperando.BoolType Or
                 _op2tipoDato = clsFunzione.EnumTipoDatoOperando.BoolType Or
@@ -54,7 +54,7 @@ Public Class clsFunzioneIni
         End Get
     End Property
 
-    Public ReadOnly Property IsNumeric
+    Public ReadOnly Property IsNumeric As Boolean
         Get
             Return _op1tipoDato = clsFunzione.EnumTipoDatoOperando.LongFloatType Or
                 _op2tipoDato = clsFunzione.EnumTipoDatoOperando.LongFloatType Or
@@ -116,11 +116,11 @@ Public Class clsFunzioneIniList
     End Property
 
     Private Shared Function GetBoolean(item As clsFunzioneIni) As Boolean
-        Return CBool(item.IsBoolean)
+        Return item.IsBoolean
     End Function
 
     Private Shared Function GetNumeric(item As clsFunzioneIni) As Boolean
-        Return CBool(item.IsNumeric)
+        Return item.IsNumeric
     End Function
 
     ''' <summary>

@@ -19,8 +19,7 @@ Public Class clsModuleIniList
     ''' </summary>
     Public Shared Function Load(path As String) As Boolean
         Try
-            Dim lista() As String = {}
-            lista = clsINI.INI_LEGGI(path, sezModules)
+            Dim lista() As String = clsINI.INI_LEGGI(path, sezModules)
             ReDim Preserve lista(lista.Length - 2)
             For i = 0 To lista.Length - 1
                 _items.Add(clsModuleIni.Initialize(lista(i)))

@@ -389,15 +389,15 @@ Public Class clsLettura
             Else
                 Select Case flags And 7
                     Case 0
-                        lettura.tipoDato = CInt(clsLettura.EnumTipiDatoS401numero.IntegerType)
+                        lettura.tipoDato = clsLettura.EnumTipiDatoS401numero.IntegerType
                     Case 6
-                        lettura.tipoDato = CInt(clsLettura.EnumTipiDatoS401numero.LongMSWType)
+                        lettura.tipoDato = clsLettura.EnumTipiDatoS401numero.LongMSWType
                     Case 2
-                        lettura.tipoDato = CInt(clsLettura.EnumTipiDatoS401numero.LongLSWType)
+                        lettura.tipoDato = clsLettura.EnumTipiDatoS401numero.LongLSWType
                     Case 7
-                        lettura.tipoDato = CInt(clsLettura.EnumTipiDatoS401numero.FloatMSWType)
+                        lettura.tipoDato = clsLettura.EnumTipiDatoS401numero.FloatMSWType
                     Case 3
-                        lettura.tipoDato = CInt(clsLettura.EnumTipiDatoS401numero.FloatLSWType)
+                        lettura.tipoDato = clsLettura.EnumTipiDatoS401numero.FloatLSWType
                 End Select
                 lettura.tipoScalaIsFloat = (flags And 32) <> 0
                 lettura.tipoOffsetIsFloat = (flags And 64) <> 0

@@ -138,8 +138,7 @@ Class clsS401cfg
                 For chiave = 0 To CInt(vChiavi(vChiavi.Length - 1))
                     'valore nel formato comando,indirizzoModulo,indirizzoRegistro,nome,funzione di controllo
                     value = clsINI.INI_LEGGI(path, sezScritture, vChiavi(chiave), "")
-                    Dim newScrittura As clsScrittura = clsScrittura.InitializeByString(value)
-                    _listScritture.Add(newScrittura)
+                    _listScritture.Add(clsScrittura.InitializeByString(value))
                 Next
             Catch ex As Exception
                 Console.WriteLine("Load {0} failed: {1}", "scritture", ex.Message)

@@ -232,7 +232,7 @@ Public Class clsScrittura
     ''' <param name="writeRegisterIni">Informazioni del registro selezionato</param>
     ''' <param name="modulo">Informazioni del modulo</param>
     ''' <returns>Nuovo oggetto scrittura associato.</returns>
-    Public Shared Function Initialize(ByRef writeRegisterIni As RegisterWriteIni, ByVal modulo As clsModule) As Object
+    Public Shared Function Initialize(ByRef writeRegisterIni As RegisterWriteIni, ByVal modulo As clsModule) As clsScrittura
         Dim newScrittura As New clsScrittura
 
         'Completamento scrittura restituita

@@ -27,7 +27,7 @@ Public Class ucListaModuliItem
     ''' <summary>
     ''' Returns Nothing if any step throws, for example when an image is missing.
     ''' </summary>
-    Public Shared Function Initialize(ByRef moduleIni As clsModuleIni) As Object
+    Public Shared Function Initialize(ByRef moduleIni As clsModuleIni) As ucListaModuliItem
 
         Dim listaModuliItem As New ucListaModuliItem
         Try

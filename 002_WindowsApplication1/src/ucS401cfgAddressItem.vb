@@ -340,8 +340,7 @@ Public Class ucS401cfgAddressItem
             Dim tmpPathApp As String = System.IO.Path.Combine(pathEasy, nameExe)
             Dim tmpParam As String = ""
 
-            Dim proc As New Process
-            proc = Process.Start(New ProcessStartInfo(tmpPathApp, tmpParam))
+            Dim proc As Process = Process.Start(New ProcessStartInfo(tmpPathApp, tmpParam))
             ' This blocks the UI thread until the tool exits, polling every 400 ms. The form does
             ' not respond meanwhile.
             While Not proc.HasExited
