@@ -8,8 +8,7 @@ Public Class ucS401funzioni
     ''' </summary>
     Private _items As New List(Of ucS401funzioneItem)
     ''' <summary>
-    ''' Used both as the top margin for the first row and as the message number skipped in
-    ''' OnNotifyMessage. Changing it changes both.
+    ''' Top margin of the first row.
     ''' </summary>
     Private Const yoffset As Integer = 20
 
@@ -47,7 +46,7 @@ Public Class ucS401funzioni
     End Sub
 
     Protected Overrides Sub OnNotifyMessage(ByVal m As System.Windows.Forms.Message)
-        If m.Msg <> yoffset Then MyBase.OnNotifyMessage(m)
+        If m.Msg <> &H14 Then MyBase.OnNotifyMessage(m)
     End Sub
 
     Public Sub Initialize()

@@ -10,8 +10,7 @@ Public Class ucS401letture
     ''' </summary>
     Private _items As New List(Of ucS401lettureItem)
     ''' <summary>
-    ''' Used both as the top margin for the first row and as the message number skipped in
-    ''' OnNotifyMessage.
+    ''' Top margin of the first row.
     ''' </summary>
     Private Const yoffset As Integer = 20
 
@@ -49,7 +48,7 @@ Public Class ucS401letture
     End Sub
 
     Protected Overrides Sub OnNotifyMessage(ByVal m As System.Windows.Forms.Message)
-        If m.Msg <> yoffset Then MyBase.OnNotifyMessage(m)
+        If m.Msg <> &H14 Then MyBase.OnNotifyMessage(m)
     End Sub
 
     ''' <summary>

@@ -4,8 +4,7 @@ Public Class ucS401scritture
     Private _items As New List(Of ucS401ScrittureItem)()
 
     ''' <summary>
-    ''' This is both the top margin of the list and the message number dropped in OnNotifyMessage
-    ''' (20 is WM_ERASEBKGND), so changing one changes the other.
+    ''' Top margin of the first row.
     ''' </summary>
     Private Const yoffset As Integer = 20
 
@@ -42,7 +41,7 @@ Public Class ucS401scritture
 
     Protected Overrides Sub OnNotifyMessage(ByVal m As Message)
         'Filter out the WM_ERASEBKGND message
-        If m.Msg <> yoffset Then
+        If m.Msg <> &H14 Then
             MyBase.OnNotifyMessage(m)
         End If
     End Sub
