@@ -6,9 +6,6 @@ Public Class DipSwitch
 
     Public NumBits As Integer
     Public StartBit As Integer
-    ''' <summary>
-    ''' Copies both fields from ds, so the two instances stay independent.
-    ''' </summary>
     Public Sub New(ds As DipSwitch)
         NumBits = ds.NumBits
         StartBit = ds.StartBit

@@ -5,24 +5,13 @@ Partial Public Class Procedura_guidata
     ' Variabili globali
     Private cult As String
     Private ricautComs() As String
-    ''' <summary>
-    ''' These Integer fields start at 0. An index or code of 0 read from them cannot be told apart
-    ''' from a field that was never set.
-    ''' </summary>
     Private ricautIndCom As Integer
     Private ricautBaud As Integer
     Private ricautParity As Integer
     Private ricautAddr As Integer
     Private ability As Integer
-    ''' <summary>
-    ''' Both flags start False.
-    ''' </summary>
     Private flag_integral As Boolean
     Private display_tot As Boolean
-    ''' <summary>
-    ''' All four Doubles start at 0.0, so each LO and HI pair is equal until set. A span taken as HI
-    ''' minus LO is then 0. Dividing a Double by it gives Infinity or NaN, with no exception raised.
-    ''' </summary>
     Private LO_T_S311A As Double
     Private HI_T_S311A As Double
     Private newLO_T_S311A As Double
@@ -30,10 +19,6 @@ Partial Public Class Procedura_guidata
     Private firmwareRevision As Integer
     Private oldDP As Integer
 
-    ''' <summary>
-    ''' Timer2, Timer3, Timer4 and ImageList1 are components, not controls. They never appear in a
-    ''' Controls collection of the form or of any container.
-    ''' </summary>
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents Label3 As Label
@@ -47,15 +32,8 @@ Partial Public Class Procedura_guidata
     Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
-    ''' <summary>
-    ''' TabPage37 is declared as TabPage, not DratefenTabPage. Members specific to DratefenTabPage are
-    ''' not reachable through this field without a cast.
-    ''' </summary>
     Friend WithEvents TabPage37 As TabPage
     Friend WithEvents Label15 As Label
-    ''' <summary>
-    ''' UcS401cfgModuli1 is of type ucS401cfgAddress. The field name does not match the type name.
-    ''' </summary>
     Friend WithEvents UcS401cfgModuli1 As ucS401cfgAddress
     Friend WithEvents UcS401RWBus1 As ucS401RWBus
     Friend WithEvents UcS401RWBus2 As ucS401RWBus

@@ -29,9 +29,6 @@ Public Class frmCaratteriSpeciali
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Hide()
     End Sub
-    ''' <summary>
-    ''' With no subscriber, RaiseEvent does nothing.
-    ''' </summary>
     Public Event aggiungiCarattere(ByVal ch As String)
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' The caption from resources is the text sent, so editing or localising it changes what

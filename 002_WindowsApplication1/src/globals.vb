@@ -26,10 +26,6 @@ Public Module globals
     Public Const max_caratteri_unita_misura As Integer = 5
 
 
-    ''' <summary>
-    ''' BaudRateList is built as its own copy of these speeds, so changing the list leaves
-    ''' busSpeedArray unchanged.
-    ''' </summary>
     Private busSpeedArray As Integer() = New Integer() {1200, 2400, 4800, 9600, 14400, 19200, 28800, 38400, 57600, 115200}
     Public BaudRateList As New List(Of Integer)(busSpeedArray)
 
@@ -162,9 +158,6 @@ Public Module globals
 
     'configura visualizzazione letture fatta dall'utente
     Public Const keyVisNumMisure As String = "NUM MEASURES DISPLAYED" 'nome key
-    ''' <summary>
-    ''' Same text as keyLang, so within one section both constants name the same entry.
-    ''' </summary>
     Public Const keyVisLingua As String = "LANGUAGE" 'nome key
 
     'modbus master reading
@@ -174,9 +167,6 @@ Public Module globals
     Public Const keyMBMdelay As String = "MODBUS MASTER DELAY" 'nome key
     Public Const keyVisAutoScroll As String = "AUTOSCROLL" 'nome key
     Public Const keyVisAutoScrollOnOff As String = "AUTOSCROLL_ONOFF" 'nome key
-    ''' <summary>
-    ''' Not the same text as keyMenuPassword; the two name different entries.
-    ''' </summary>
     Public Const keyPassword As String = "PASSWORD MENU" 'nome key
 
 #End Region
