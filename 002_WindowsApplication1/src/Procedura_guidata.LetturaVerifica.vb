@@ -89,8 +89,8 @@ Partial Public Class Procedura_guidata
                     Return False
                 End If
                 Dim lett As clsLettura
-                Dim ind As Integer = 0
-                lett = clsLettura.SetFromModbusRecord(regconfig, ind)
+                Dim indirizzoModulo As Integer = 0
+                lett = clsLettura.SetFromModbusRecord(regconfig, indirizzoModulo)
                 If lett IsNot Nothing Then
                     ListLetture.Add(lett)
                     Dim assigned As Boolean = False
@@ -107,13 +107,13 @@ Partial Public Class Procedura_guidata
                                 ' There is one clsModule per address and ini module name; later
                                 ' readings reuse it instead of adding a duplicate.
                                 For Each mod1 As clsModule In ListModuli
-                                    If mod1.Address = ind And mod1.Name = obj.Name Then
+                                    If mod1.Address = indirizzoModulo And mod1.Name = obj.Name Then
                                         ModDef = mod1
                                         Exit For
                                     End If
                                 Next
                                 If ModDef Is Nothing Then
-                                    ModDef = New clsModule(obj, ind)
+                                    ModDef = New clsModule(obj, indirizzoModulo)
                                     ListModuli.Add(ModDef)
                                 End If
                                 'inizializza registro in base al modulo
@@ -133,7 +133,7 @@ Partial Public Class Procedura_guidata
                         Dim obj As clsModule = Nothing
                         'read error, inizializzo cercando modulo USER (Z-USER) ultimo modulo definito
                         For Each mod1 As clsModule In ListModuli
-                            If mod1.Address = ind Then
+                            If mod1.Address = indirizzoModulo Then
                                 obj = mod1
                                 Exit For
                             End If
@@ -326,7 +326,7 @@ Partial Public Class Procedura_guidata
             reply = mRtu.Read_Holding_Registers(27, 1)
             ' Bits 8..11 (mask 3840) select the analog output type: 1 is volts, 2 is 4..20 mA, 3
             ' is 0..20 mA, and any other value hides the output box.
-            Dim volFreq As Integer = ((reply(0) And 3840) \ 256)
+            Dim tipoUscita As Integer = ((reply(0) And 3840) \ 256)
 
 
             ' acquisizione valori non strutturati
@@ -443,16 +443,16 @@ Partial Public Class Procedura_guidata
             End If
 
 
-            ' totalizzatore
+            ' misura istantanea
             reply = mRtu.Read_Holding_Registers(41, 2)
-            Dim Ttot As Int64 = getLong(reply, 0)
-            ' For example, a Ttot of 12345 with decFlow 2 shows as 123.45.
-            Dim Tobj As Double = Ttot / (10 ^ decFlow)
+            Dim valoreIstantaneo As Int64 = getLong(reply, 0)
+            ' For example, a valoreIstantaneo of 12345 with decFlow 2 shows as 123.45.
+            Dim misuraIstantanea As Double = valoreIstantaneo / (10 ^ decFlow)
 
 
 
             ' var indipendenti dallo schema
-            Dim flow As Double
+            Dim misuraTotalizzatore As Double
             Dim formatStr As String
             ' Builds "{0:0.00}" for decFlow 2, or "{0:0}" for 0.
             formatStr = "{0:0"
@@ -475,7 +475,7 @@ Partial Public Class Procedura_guidata
             ElseIf buscitaUnder Then
                 txtMisuraIstantanea.Text = ripetiChar("U", flowDecMax)
             Else
-                txtMisuraIstantanea.Text = String.Format(formatStr, Tobj)
+                txtMisuraIstantanea.Text = String.Format(formatStr, misuraIstantanea)
             End If
 
             Dim formatFreq = "{0:0.00}"
@@ -487,7 +487,7 @@ Partial Public Class Procedura_guidata
             pBarReading.Value = 80
 
             reply = mRtu.Read_Holding_Registers(43, 2)
-            flow = getLong(reply, 0) / (10 ^ decscale)
+            misuraTotalizzatore = getLong(reply, 0) / (10 ^ decscale)
 
 
             ' Zero-pads the integer part to flowDecMin minus decscale digits. For example,
@@ -505,7 +505,7 @@ Partial Public Class Procedura_guidata
             Else
                 formatStr = formatStr & "}"
             End If
-            txtMisuraTot.Text = String.Format(formatStr, flow)
+            txtMisuraTot.Text = String.Format(formatStr, misuraTotalizzatore)
 
             pBarReading.Value = 100
 
@@ -514,13 +514,13 @@ Partial Public Class Procedura_guidata
                 pFlow = 0
                 percent = 0
             Else
-                ' Position of Ttot between the min and max read from registers 19..22. For
-                ' example, min 0, max 1000 and Ttot 250 give 25. It is left unclamped here; the
-                ' bar and each output clamp it on their own.
-                percent = ((Ttot - intValFlowMin) * 100) / (intValFlowMax - intValFlowMin)
-                If Ttot < intValFlowMin Then
+                ' Position of valoreIstantaneo between the min and max read from registers 19..22.
+                ' For example, min 0, max 1000 and valoreIstantaneo 250 give 25. It is left
+                ' unclamped here; the bar and each output clamp it on their own.
+                percent = ((valoreIstantaneo - intValFlowMin) * 100) / (intValFlowMax - intValFlowMin)
+                If valoreIstantaneo < intValFlowMin Then
                     pFlow = 0
-                ElseIf Ttot > intValFlowMax Then
+                ElseIf valoreIstantaneo > intValFlowMax Then
                     pFlow = 100
                 Else
                     pFlow = percent
@@ -538,26 +538,26 @@ Partial Public Class Procedura_guidata
             End If
 
             'out A
-            If (volFreq = 1) Then
+            If (tipoUscita = 1) Then
                 gBoxUscita.Enabled = True
                 gBoxUscita.Visible = True
                 txtUscitaUnitaMisura.Text = "V"
                 ' 0..100% maps to 0..10 V, so 50% gives 5.0. The value is clamped to 0..11.9.
-                Dim Hz As Single = percent / 100 * 10
-                If Hz > 11.9 Then
-                    Hz = 11.9
-                ElseIf Hz < 0 Then
-                    Hz = 0
+                Dim volt As Single = percent / 100 * 10
+                If volt > 11.9 Then
+                    volt = 11.9
+                ElseIf volt < 0 Then
+                    volt = 0
                 End If
                 If buscitaMin Then
                     If ctrError Then
-                        Hz = 0
+                        volt = 0
                     Else
-                        Hz = 11.9
+                        volt = 11.9
                     End If
                 End If
-                txtUscitaValore.Text = String.Format("{0:0.0}", Hz)
-            ElseIf (volFreq = 2) Then
+                txtUscitaValore.Text = String.Format("{0:0.0}", volt)
+            ElseIf (tipoUscita = 2) Then
                 gBoxUscita.Enabled = True
                 gBoxUscita.Visible = True
                 txtUscitaUnitaMisura.Text = "mA"
@@ -576,7 +576,7 @@ Partial Public Class Procedura_guidata
                     End If
                 End If
                 txtUscitaValore.Text = String.Format("{0:0.0}", Ma2)
-            ElseIf (volFreq = 3) Then
+            ElseIf (tipoUscita = 3) Then
                 gBoxUscita.Enabled = True
                 gBoxUscita.Visible = True
                 txtUscitaUnitaMisura.Text = "mA"

@@ -278,7 +278,7 @@ Partial Public Class Procedura_guidata
         Return value
     End Function
 
-#Region "usb"
+#Region "listaModuli"
 
     Private Sub listaModuli_ItemDragComplete(sender As Object, e As EventArgs) Handles listaModuli.ItemDragComplete
         UcS401cfgMasterBus1.Refresh()

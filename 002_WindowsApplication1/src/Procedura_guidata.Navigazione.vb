@@ -397,14 +397,14 @@ Partial Public Class Procedura_guidata
 
 
                 Try
-                    Dim b As String
+                    Dim baud As String
                     ' The baud text is taken up to the first space. An item without a space, or no
                     ' selection at all, throws here and is reported as not connected.
-                    b = cmbModbusBaud.Items(cmbModbusBaud.SelectedIndex)
-                    b = b.Substring(0, b.IndexOf(" "))
+                    baud = cmbModbusBaud.Items(cmbModbusBaud.SelectedIndex)
+                    baud = baud.Substring(0, baud.IndexOf(" "))
 
                     If checkConnected(cmbModbusCom.Items(cmbModbusCom.SelectedIndex),
-                                      CInt(b),
+                                      CInt(baud),
                                       cmbModbusParity.SelectedIndex,
                                       numModbusAddr.Value) Then
                         ' The retry timer stops once the device answers, so no further attempts
@@ -413,7 +413,7 @@ Partial Public Class Procedura_guidata
                         stato = EnumStato.MenuConfigurazione
                         btnAvanti.Enabled = False
                         btnIndietro.Enabled = True
-                        visualizzaMsg(My.Resources.ConnessoAS401 + " : " + cmbModbusCom.SelectedItem + " Addr : " + String.Format("{0}", numModbusAddr.Value) + " Baud : " + b + " Parity : " + cmbModbusParity.SelectedItem)
+                        visualizzaMsg(My.Resources.ConnessoAS401 + " : " + cmbModbusCom.SelectedItem + " Addr : " + String.Format("{0}", numModbusAddr.Value) + " Baud : " + baud + " Parity : " + cmbModbusParity.SelectedItem)
                         showStato()
                     Else
                         visualizzaMsg(My.Resources.NonConnessoaS401)

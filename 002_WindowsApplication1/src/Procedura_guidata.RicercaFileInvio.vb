@@ -130,10 +130,10 @@ Partial Public Class Procedura_guidata
         ' "6,0,1-10". The baud index points into cmbModbusBaud.
         Dim s As String = ra_values(ra_index)
         Dim baudind As String = s.Substring(0, s.IndexOf(","))
-        Dim i As Integer = Integer.Parse(baudind)
+        Dim indiceBaud As Integer = Integer.Parse(baudind)
         s = s.Substring(s.IndexOf(",") + 1)
 
-        Dim baud_s As String = cmbModbusBaud.Items(Integer.Parse(baudind))
+        Dim baud_s As String = cmbModbusBaud.Items(indiceBaud)
         ' The baud rate is the text of the baud item before its first space, so every item must
         ' start with the number and a space.
         Dim baud As String = baud_s.Substring(0, baud_s.IndexOf(" "))
@@ -158,7 +158,7 @@ Partial Public Class Procedura_guidata
             cmbModbusCom.Items.Clear()
             cmbModbusCom.Items.AddRange(ricautComs)
             cmbModbusCom.SelectedIndex = ricautIndCom
-            cmbModbusBaud.SelectedIndex = i
+            cmbModbusBaud.SelectedIndex = indiceBaud
             cmbModbusParity.SelectedIndex = partind
             numModbusAddr.Value = ra_addr
 
