@@ -174,7 +174,7 @@ Partial Public Class Procedura_guidata
 #End Region
 
     Private Sub btnUpdateFirmware_Click(sender As Object, e As EventArgs) Handles btnUpdateFirmware.Click
-        stato = 2
+        stato = StatiWizard.RICERCAAUTOMATICA
         nuovaTab()
         setOffline(False)
         btnIndietro.Enabled = False
@@ -221,7 +221,7 @@ Partial Public Class Procedura_guidata
         Else
             ' No serial port was found, so the wizard returns to the not-connected state with only
             ' Back enabled.
-            stato = 1
+            stato = StatiWizard.MAINMENU
 
             txtStato.Text = My.Resources.StNonConnesso
             nuovaTab()
@@ -250,7 +250,7 @@ Partial Public Class Procedura_guidata
             Timer5.Stop()
 
             If retrieveInfo() <> 2 Then '2 è il valore di ritorno di retrieveInfo() in caso di non risposta
-                stato = 14
+                stato = StatiWizard.UPDATEFW
                 nuovaTab()
 
                 btnIndietro.Enabled = True
@@ -454,7 +454,7 @@ Partial Public Class Procedura_guidata
             deletingReg = serialCommProc.getdeletingRegister()
             ' Erasing fills the bar from 0 to 30. Register 64 gives 64 * 30 / 128 = 15, and the
             ' result is rounded to Integer.
-            barUpdate.Value = deletingReg * 30 / 128
+            barUpdate.Value = deletingReg * 30 / SerialCommandProcessor.PageCount
         End If
 
     End Sub
