@@ -774,12 +774,12 @@ Partial Public Class Procedura_guidata
         TrackBarTimeoutRadio.Value = 16
     End Sub
 
-    Private Sub TrackBarTimeoutBus_Scroll_1(sender As System.Object, e As System.EventArgs) Handles TrackBarTimeoutBus.ValueChanged
+    Private Sub TrackBarTimeoutBus_ValueChanged(sender As System.Object, e As System.EventArgs) Handles TrackBarTimeoutBus.ValueChanged
         ' Each trackbar step is 31.25 ms, so step 4 is 125 ms. The presets pair radio step 16 with
         ' 500 ms, which is the same 31.25 ms per step.
         TextBoxmsTimeoutBus.Text = TrackBarTimeoutBus.Value * 31.25
     End Sub
-    Private Sub btnRicercaMan_Click_1(sender As Object, e As EventArgs) Handles btnRicercaMan.Click
+    Private Sub btnRicercaMan_Click(sender As Object, e As EventArgs) Handles btnRicercaMan.Click
         stato = StatiWizard.RICERCAMANUALE
         nuovaTab()
         btnIndietro.Enabled = True
