@@ -9,8 +9,8 @@ Partial Public Class Procedura_guidata
     Private Const regDigitali As Integer = 1100
     Private Const regAnalogiche As Integer = 1800
     Private Const regPasso As Integer = 32
-    Private Const regDigitale As Integer = 29
-    Private Const regAnalogica As Integer = 30
+    Private Const numRegDigitale As Integer = 29
+    Private Const numRegAnalogica As Integer = 30
 
     ''' <summary>Combo: indice scelto; NumericUpDown e trackbar: valore.</summary>
     Private Function campiMain() As Control()
@@ -88,7 +88,7 @@ Partial Public Class Procedura_guidata
             Dim ok As Boolean = mRtu.Write_Multiple_Register(regMain, v.Length, v).Length > 0
             For i As Integer = 0 To numDigitali + numAnalogiche - 1
                 Dim p As Object = If(i < numDigitali, CObj(digitali(i)), analogiche(i - numDigitali))
-                Dim r(If(i < numDigitali, regDigitale, regAnalogica) - 1) As Integer
+                Dim r(If(i < numDigitali, numRegDigitale, numRegAnalogica) - 1) As Integer
                 buildNome(p.srgDispositivo, p.srgNome, p.dstDispositivo, p.dstNome, r)
                 campiPunto(p, r, True)
                 Dim reg As Integer = If(i < numDigitali, regDigitali + i * regPasso, regAnalogiche + (i - numDigitali) * regPasso)
@@ -125,13 +125,13 @@ Partial Public Class Procedura_guidata
             Dim r() As Integer = {0}
             For i As Integer = 0 To nd + na - 1
                 If i < nd Then
-                    r = mRtu.Read_Holding_Registers(regDigitali + i * regPasso, regDigitale)
+                    r = mRtu.Read_Holding_Registers(regDigitali + i * regPasso, numRegDigitale)
                     If r.Length = 0 Then Exit For
                     digitali(i) = New clsDigitale(Nothing, Nothing, Nothing)
                     setNomeDigitale(r, digitali(i))
                     campiPunto(digitali(i), r, False)
                 Else
-                    r = mRtu.Read_Holding_Registers(regAnalogiche + (i - nd) * regPasso, regAnalogica)
+                    r = mRtu.Read_Holding_Registers(regAnalogiche + (i - nd) * regPasso, numRegAnalogica)
                     If r.Length = 0 Then Exit For
                     analogiche(i - nd) = New clsAnalogica(Nothing, Nothing, Nothing)
                     setNomeAnalogica(r, analogiche(i - nd))
