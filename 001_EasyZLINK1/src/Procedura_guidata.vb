@@ -196,24 +196,24 @@ Partial Public Class Procedura_guidata
             ra_newAddr = False
 
             Dim i As Integer
-            Dim test As Integer = 0
-            Dim msg As String
+            Dim numIndirizzi As Integer = 0
+            Dim voce As String
             Dim tmin As String
             Dim tmax As String
 
             ' Each entry must hold two commas followed by "min-max". Text up to each comma is
             ' dropped, and each range adds max - min + 1 steps.
             For i = 0 To ra_values.Length - 1
-                msg = ra_values(i)
-                msg = msg.Substring(msg.IndexOf(",") + 1)
-                msg = msg.Substring(msg.IndexOf(",") + 1)
-                tmin = msg.Substring(0, msg.IndexOf("-"))
-                tmax = msg.Substring(msg.IndexOf("-") + 1)
-                test = test + CInt(tmax) - CInt(tmin) + 1
+                voce = ra_values(i)
+                voce = voce.Substring(voce.IndexOf(",") + 1)
+                voce = voce.Substring(voce.IndexOf(",") + 1)
+                tmin = voce.Substring(0, voce.IndexOf("-"))
+                tmax = voce.Substring(voce.IndexOf("-") + 1)
+                numIndirizzi = numIndirizzi + CInt(tmax) - CInt(tmin) + 1
             Next
             ' Total steps per port times the port count. For example, ranges 1-10 and 5-5 give 11
             ' steps, and two ports give ra_total 22.
-            ra_total = ricautComs.Length * test
+            ra_total = ricautComs.Length * numIndirizzi
 
 
             ra_tent = 1
@@ -274,16 +274,16 @@ Partial Public Class Procedura_guidata
         Timer5.Start()
         serialCommProc.GetInfo()
         System.Threading.Thread.Sleep(1000)
-        Dim dlen As String = serialCommProc.getOutput
+        Dim versione As String = serialCommProc.getOutput
         ' IsNumeric short-circuits the numeric comparison. Comparing non-numeric version text with
         ' 65535 would throw InvalidCastException.
-        If IsNumeric(dlen) AndAlso dlen = 65535 Then
+        If IsNumeric(versione) AndAlso versione = 65535 Then
             'bootloader su ZLINK1
             Timer5.Stop()
             serialCommProc.portClose()
 
             Return 0
-        ElseIf dlen = "" Then
+        ElseIf versione = "" Then
             'nessuna risposta dallo ZLINK1
             Timer5.Stop()
             serialCommProc.portClose()
@@ -291,7 +291,7 @@ Partial Public Class Procedura_guidata
             Return (2)
         Else
             'App Version su ZLINK1
-            txtFWVersion.Text = dlen
+            txtFWVersion.Text = versione
             Timer5.Stop()
             serialCommProc.portClose()
 
