@@ -175,8 +175,7 @@ Partial Public Class Procedura_guidata
     End Function
 
     Private Sub decodeCmb(ByRef c As ComboBox, s As String)
-        Dim val As String = s.Substring(s.IndexOf(",") + 1)
-        c.SelectedIndex = val
+        c.SelectedIndex = s.Substring(s.IndexOf(",") + 1)
     End Sub
 
     ' Identità dello Z-LINK1 (9600 N 8 2, indirizzo 1): registro 0 = deviceID_ZLINK1, registro 1 = versione firmware.

@@ -278,7 +278,7 @@ Partial Public Class Procedura_guidata
         End If
         ' This assignment replaces the whole register. The name characters are then added into its
         ' low byte or written into the following registers.
-        v(0 + offset) = srgDisp * 256
+        v(offset) = srgDisp * 256
         Dim x As Integer = 0
         'srgNome locale che interviene nel buildin di una singola analogica o digitale alla volta
         For i = 1 To 16
