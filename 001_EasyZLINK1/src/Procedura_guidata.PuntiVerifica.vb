@@ -756,7 +756,6 @@ Partial Public Class Procedura_guidata
         NumericUpDownTimeoutDiscovery.Value = 1000
         NumericUpDownRetryRadio.Value = 1
         TrackBarTimeoutBus.Value = 4
-        ' The integer is converted to text when it is assigned to the TextBox.
         TextBoxmsTimeoutBus.Text = 125
         TextBoxmsTimeoutRadio.Text = 500
         TrackBarTimeoutRadio.Value = 16
