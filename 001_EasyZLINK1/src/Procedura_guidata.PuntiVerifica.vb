@@ -278,7 +278,7 @@ Partial Public Class Procedura_guidata
         End If
         ' This assignment replaces the whole register. The name characters are then added into its
         ' low byte or written into the following registers.
-        v(0 + offset) = srgDisp * 256
+        v(offset) = srgDisp * 256
         Dim x As Integer = 0
         'srgNome locale che interviene nel buildin di una singola analogica o digitale alla volta
         For i = 1 To 16
@@ -756,7 +756,6 @@ Partial Public Class Procedura_guidata
         NumericUpDownTimeoutDiscovery.Value = 1000
         NumericUpDownRetryRadio.Value = 1
         TrackBarTimeoutBus.Value = 4
-        ' The integer is converted to text when it is assigned to the TextBox.
         TextBoxmsTimeoutBus.Text = 125
         TextBoxmsTimeoutRadio.Text = 500
         TrackBarTimeoutRadio.Value = 16
@@ -774,12 +773,12 @@ Partial Public Class Procedura_guidata
         TrackBarTimeoutRadio.Value = 16
     End Sub
 
-    Private Sub TrackBarTimeoutBus_Scroll_1(sender As System.Object, e As System.EventArgs) Handles TrackBarTimeoutBus.ValueChanged
+    Private Sub TrackBarTimeoutBus_ValueChanged(sender As System.Object, e As System.EventArgs) Handles TrackBarTimeoutBus.ValueChanged
         ' Each trackbar step is 31.25 ms, so step 4 is 125 ms. The presets pair radio step 16 with
         ' 500 ms, which is the same 31.25 ms per step.
         TextBoxmsTimeoutBus.Text = TrackBarTimeoutBus.Value * 31.25
     End Sub
-    Private Sub btnRicercaMan_Click_1(sender As Object, e As EventArgs) Handles btnRicercaMan.Click
+    Private Sub btnRicercaMan_Click(sender As Object, e As EventArgs) Handles btnRicercaMan.Click
         stato = StatiWizard.RICERCAMANUALE
         nuovaTab()
         btnIndietro.Enabled = True
