@@ -420,23 +420,23 @@ Public Class clsLettura
                 End If
             End If
 
-            Dim tmp(7) As Char
+            Dim caratteriNome(7) As Char
             For i As Integer = 0 To 3
-                tmp(2 * i) = Chr(register(6 + i) \ 256)
-                tmp(2 * i + 1) = Chr(register(6 + i) And 255)
+                caratteriNome(2 * i) = Chr(register(6 + i) \ 256)
+                caratteriNome(2 * i + 1) = Chr(register(6 + i) And 255)
             Next
-            Dim stmp As String = New String(tmp)
+            Dim stmp As String = New String(caratteriNome)
             ' Trim drops the padding, and also any leading or trailing spaces of the original
             ' name.
             lettura.nome = stmp.Trim()
 
-            Dim dummy(4) As Char
+            Dim caratteriUnitaMisura(4) As Char
             For i As Integer = 0 To 1
-                dummy(2 * i) = Chr(register(10 + i) \ 256)
-                dummy(2 * i + 1) = Chr(register(10 + i) And 255)
+                caratteriUnitaMisura(2 * i) = Chr(register(10 + i) \ 256)
+                caratteriUnitaMisura(2 * i + 1) = Chr(register(10 + i) And 255)
             Next
-            dummy(4) = Chr(register(12) \ 256)
-            stmp = New String(dummy)
+            caratteriUnitaMisura(4) = Chr(register(12) \ 256)
+            stmp = New String(caratteriUnitaMisura)
             lettura.unitaMisura = stmp.Trim()
 
             Return lettura

@@ -37,7 +37,7 @@ Public Class ucS401cfgMasterBusItem
         End Try
     End Function
 
-    Private Sub ucS401cfgModuloSingolo_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
+    Private Sub ucS401cfgMasterBusItem_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
         ' Start the Drag-&-Drop operation from here
         DragDropStart(e)
     End Sub

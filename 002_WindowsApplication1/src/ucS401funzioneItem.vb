@@ -58,15 +58,15 @@ Public Class ucS401funzioneItem
         Try
             ' A position outside 1..20 throws, and the Catch turns any failure into Nothing, so
             ' callers must check the result.
-            Dim e As New ucS401funzioneItem With {._funzione = funzione, .Position = position}
-            e.cmbFunz.Items.Clear()
+            Dim item As New ucS401funzioneItem With {._funzione = funzione, .Position = position}
+            item.cmbFunz.Items.Clear()
 
             ' Filled before clsToView so its SelectedItem assignment can match an entry.
-            e.cmbFunz.Items.AddRange(clsS401cfg.GetListaFunzioniDisponibili())
+            item.cmbFunz.Items.AddRange(clsS401cfg.GetListaFunzioniDisponibili())
 
-            e.clsToView()
+            item.clsToView()
 
-            Return e
+            Return item
         Catch ex As Exception
             Return Nothing
         End Try

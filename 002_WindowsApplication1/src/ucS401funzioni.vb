@@ -63,11 +63,10 @@ Public Class ucS401funzioni
 
     Public Sub addFunzione()
 
-        Dim total As Integer = clsS401cfg.ListFunzioni.Count
-        Dim v As clsFunzione = clsFunzione.Initialize()
-        clsS401cfg.ListFunzioni.Add(v)
+        Dim nuovaFunzione As clsFunzione = clsFunzione.Initialize()
+        clsS401cfg.ListFunzioni.Add(nuovaFunzione)
         ' After Add, Count is the new function's 1-based position.
-        InsertItem(v, clsS401cfg.ListFunzioni.Count)
+        InsertItem(nuovaFunzione, clsS401cfg.ListFunzioni.Count)
 
         refreshView()
 
@@ -143,7 +142,7 @@ Public Class ucS401funzioni
         Return _items.Count
     End Function
 
-    Private Sub ucS401letture_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
+    Private Sub ucS401funzioni_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
         Panel1.Visible = False
         Try
             Dim _item As ucS401funzioneItem = e.Data.GetData(GetType(ucS401funzioneItem))

@@ -105,10 +105,10 @@ Public Class ucS401scritture
     End Sub
 
     Private Sub InsertItem(ByRef item As clsScrittura, position As Integer)
-        Dim y As ucS401ScrittureItem = ucS401ScrittureItem.Initialize(item, position)
-        _items.Add(y)
-        Me.Controls.Add(y)
-        AddHandler y.DeleteEvent, AddressOf DeleteEventHandler
+        Dim ctrl As ucS401ScrittureItem = ucS401ScrittureItem.Initialize(item, position)
+        _items.Add(ctrl)
+        Me.Controls.Add(ctrl)
+        AddHandler ctrl.DeleteEvent, AddressOf DeleteEventHandler
     End Sub
 
     Private Sub DeleteEventHandler(sender As Object, e As EventArgs)
