@@ -424,7 +424,6 @@ Partial Public Class Procedura_guidata
             If mCom.Serial_isOpen Then
                 mCom.Serial_Close()
             End If
-            Dim baud As String = cmbModbusBaud.Items(cmbModbusBaud.SelectedIndex)
             ' The test link always uses 9600 baud, 8 data bits, no parity, two stop bits, and
             ' slave address 1.
             mCom.Serial_Open(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), 9600, IO.Ports.Parity.None, 8, IO.Ports.StopBits.Two, 500, IO.Ports.Handshake.None)
@@ -432,9 +431,8 @@ Partial Public Class Procedura_guidata
             mRtu.nRetry = 3
             mRtu.Address = 1
             mRtu.Timeout = 1000
-            Dim v() As Integer = {}
+            Dim v() As Integer
             pBarReading.Value = 5
-            ReDim v(6)
             ' The 11 registers read from address 200 are used like this: v(0) is the read-failure
             ' counter, v(1) is the write-failure counter, and v(2) onward are the per-point status
             ' bits (positions 0-69: 20 digital and 50 analog).
@@ -555,14 +553,11 @@ Partial Public Class Procedura_guidata
             If mCom.Serial_isOpen Then
                 mCom.Serial_Close()
             End If
-            Dim baud As String = cmbModbusBaud.Items(cmbModbusBaud.SelectedIndex)
             mCom.Serial_Open(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), 9600, IO.Ports.Parity.None, 8, IO.Ports.StopBits.Two, 500, IO.Ports.Handshake.None)
             mRtu.Modbus_setSerial(mCom)
             mRtu.nRetry = 3
             mRtu.Address = 1
             mRtu.Timeout = 1000
-            Dim v() As Integer = {}
-            ReDim v(6)
             ' Writing 7 to register 100 is what clears the read-failure counter. The write counter
             ' uses 8 on the same register.
             Dim b() As Byte = mRtu.Write_Single_Register(100, 7)
@@ -585,14 +580,11 @@ Partial Public Class Procedura_guidata
             If mCom.Serial_isOpen Then
                 mCom.Serial_Close()
             End If
-            Dim baud As String = cmbModbusBaud.Items(cmbModbusBaud.SelectedIndex)
             mCom.Serial_Open(cmbModbusCom.Items(cmbModbusCom.SelectedIndex), 9600, IO.Ports.Parity.None, 8, IO.Ports.StopBits.Two, 500, IO.Ports.Handshake.None)
             mRtu.Modbus_setSerial(mCom)
             mRtu.nRetry = 3
             mRtu.Address = 1
             mRtu.Timeout = 1000
-            Dim v() As Integer = {}
-            ReDim v(6)
             Dim b() As Byte = mRtu.Write_Single_Register(100, 8)
             If b.Length = 0 Then
                 rcvModbusError(Nothing)

@@ -414,7 +414,6 @@ Partial Public Class Procedura_guidata
     ''' called whether the read succeeds or fails.
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         Dim result As HexImage.FileOpenResult = hexImage.OpenHexFile(openFileDialog1)
 
         barvalue = hexImage.getProgress
